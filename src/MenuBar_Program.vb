@@ -112,7 +112,7 @@ Public Class MenuBar_Program
     Private Sub mctlMenuBarItem_Journal_Admin_Activate_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As EventArgs) Handles mctlMenuBarItem_Journal_Admin_Activate.Click
 
         Try
-            Dim objDlg As New BS_CO_Help.dlgProductActivator()
+            Dim objDlg As New dlgProductActivation()
 
             If objDlg.ShowDialog(Me.mobjParentForm) <> DialogResult.OK Then
                 Try

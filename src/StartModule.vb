@@ -28,7 +28,7 @@ Module StartModule
             ' Create and display the Menu Form("mdpMain").
             '---------------------------------------------
             Dim mfrmMain As System.Windows.Forms.Form = New mdpMain
-            mfrmMain.Show()
+            Application.Run(mfrmMain)
         End If
 
     End Sub

@@ -20,7 +20,7 @@ Public Class mdpMain
 			[Global].mobjApp.DirLocal = lstrDirectory
 		Else
 			' Uses the parent of the startup folder, for example ...\App\bin gives ...\App.
-			[Global].mobjApp.DirLocal = Application.StartupPath.Substring(0, Application.StartupPath.LastIndexOf("\"))
+			[Global].mobjApp.DirLocal = Application.StartupPath.Substring(0, Application.StartupPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
 		End If
 		' The INI file below is read from this folder.
 		lstrDirectory = [Global].mobjApp.DirLocal
@@ -120,8 +120,8 @@ Public Class mdpMain
 
 			lobjConfig = New XmlDocument
 
-			If File.Exists([Global].mobjApp.DirLocal & "\RenroVex.config") Then
-				lobjConfig.Load([Global].mobjApp.DirLocal & "\RenroVex.config")
+			If File.Exists([Global].mobjApp.DirLocal & "\BuckSpy.config") Then
+				lobjConfig.Load([Global].mobjApp.DirLocal & "\BuckSpy.config")
 				lobjNode = lobjConfig.SelectSingleNode("//AppLaunchMode")
 				If Not lobjNode Is Nothing Then
 					lstrAppLaunchMode = lobjNode.InnerText
@@ -240,13 +240,13 @@ Public Class mdpMain
 
 	Private Sub mdpMain_Load(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles MyBase.Load
 		Try
-			[Global].mobjApp.DirStartup = Application.StartupPath.Substring(0, Application.StartupPath.LastIndexOf("\"))
+			[Global].mobjApp.DirStartup = Application.StartupPath.Substring(0, Application.StartupPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
 			Dim lstrDirectory As String
 			lstrDirectory = "C:\RenroVex"
 			If Directory.Exists(lstrDirectory) Then
 				[Global].mobjApp.DirLocal = lstrDirectory
 			Else
-				[Global].mobjApp.DirLocal = Application.StartupPath.Substring(0, Application.StartupPath.LastIndexOf("\"))
+				[Global].mobjApp.DirLocal = Application.StartupPath.Substring(0, Application.StartupPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
 			End If
 
 			If StartModule.IsApplicationOpen Then
@@ -275,10 +275,10 @@ Public Class mdpMain
 				SetupDBConnection()
 				SetupGlobalAppValues()
 
+				Call Execute_UpdateDatabase()
+
 				' take away the journal menu items if there are no journals
 				Call DisableMenuItems()
-
-				Call Execute_UpdateDatabase()
 
 				Call Execute_CleanUp()
 

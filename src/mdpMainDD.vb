@@ -1225,7 +1225,7 @@ Public Class mdpMainDD
 
     ' Display Product Activation
     Private Sub DisplayProductActivation()
-        Dim objFormActivate As New BS_CO_Help.dlgProductActivator
+        Dim objFormActivate As New dlgProductActivation
         Dim objDR As DialogResult
         objDR = objFormActivate.ShowDialog(Me)
         If objDR <> DialogResult.OK Then

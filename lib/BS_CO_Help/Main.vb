@@ -1,0 +1,3 @@
+''' <summary>The help library's module, imported by the menus.</summary>
+Public Module Main
+End Module

@@ -1,0 +1,3 @@
+Public Class mdcDirTaskType
+    Inherits BS_CO_Wildlife.mdcDirectory
+End Class

@@ -1,0 +1,3 @@
+Public Class mdcDirLocation
+    Inherits mdcDirectory
+End Class

@@ -1,0 +1,3 @@
+Public Class mdcDirPerson
+    Inherits mdcDirectory
+End Class

@@ -1,0 +1,3 @@
+Public Class mdcDirProperty
+    Inherits mdcDirectory
+End Class

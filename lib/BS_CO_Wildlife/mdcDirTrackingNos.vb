@@ -1,0 +1,5 @@
+Public Class mdcDirTrackingNos
+    Inherits mdcDirectory
+
+    Public mbolTypeSelect As Boolean
+End Class

@@ -1,0 +1,3 @@
+Public Class mdcDirWildlifeType
+    Inherits mdcDirectory
+End Class

@@ -1,0 +1,154 @@
+''' <summary>A label; made with a container, it is disposed with it.</summary>
+Public Class Label
+    Inherits System.Windows.Forms.Label
+
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal vobjContainer As IContainer)
+        vobjContainer.Add(Me)
+    End Sub
+End Class
+
+''' <summary>A link label; made with a container, it is disposed with it.</summary>
+Public Class LinkLabel
+    Inherits System.Windows.Forms.LinkLabel
+
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal vobjContainer As IContainer)
+        vobjContainer.Add(Me)
+    End Sub
+End Class
+
+''' <summary>A group box; made with a container, it is disposed with it.</summary>
+Public Class GroupBox
+    Inherits System.Windows.Forms.GroupBox
+
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal vobjContainer As IContainer)
+        vobjContainer.Add(Me)
+    End Sub
+End Class
+
+''' <summary>
+''' A button with a tool tip, a text colour (ColorDefault) and a colour of its picture shown as
+''' transparent (ColorTransparent).
+''' </summary>
+Public Class Button
+    Inherits System.Windows.Forms.Button
+
+    Private mobjToolTip As New System.Windows.Forms.ToolTip
+    Private mobjColorTransparent As Color = Color.Empty
+
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal vobjContainer As IContainer)
+        vobjContainer.Add(Me)
+    End Sub
+
+    Public Property ToolTip() As String
+        Get
+            Return mobjToolTip.GetToolTip(Me)
+        End Get
+        Set(ByVal vstrValue As String)
+            mobjToolTip.SetToolTip(Me, vstrValue)
+        End Set
+    End Property
+
+    Public Property ColorDefault() As Color
+        Get
+            Return ForeColor
+        End Get
+        Set(ByVal vobjValue As Color)
+            ForeColor = vobjValue
+        End Set
+    End Property
+
+    Public Property ColorTransparent() As Color
+        Get
+            Return mobjColorTransparent
+        End Get
+        Set(ByVal vobjValue As Color)
+            mobjColorTransparent = vobjValue
+            If TypeOf Image Is Bitmap Then CType(Image, Bitmap).MakeTransparent(vobjValue)
+        End Set
+    End Property
+End Class
+
+''' <summary>A check box that remembers the value it was given (ValueOriginal).</summary>
+Public Class CheckBox
+    Inherits System.Windows.Forms.CheckBox
+
+    Public ValueOriginal As Object
+
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal vobjContainer As IContainer)
+        vobjContainer.Add(Me)
+    End Sub
+End Class
+
+''' <summary>A radio button that remembers the value it was given (ValueOriginal).</summary>
+Public Class RadioButton
+    Inherits System.Windows.Forms.RadioButton
+
+    Public ValueOriginal As Object
+
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal vobjContainer As IContainer)
+        vobjContainer.Add(Me)
+    End Sub
+End Class
+
+''' <summary>
+''' The key filter of the entry boxes: which characters a box takes. Control keys always pass.
+''' </summary>
+Friend Module KeyFilter
+    Friend Function IsAllowed(ByVal vchrKey As Char, ByVal vstrText As String, ByVal vbolAlpha As Boolean, ByVal vbolNumeric As Boolean, ByVal vbolDecimal As Boolean, ByVal vbolSpace As Boolean, ByVal vbolNegative As Boolean) As Boolean
+        If Char.IsControl(vchrKey) Then Return True
+        If Char.IsDigit(vchrKey) Then Return vbolNumeric
+        If vchrKey = "."c Then Return vbolDecimal AndAlso Not vstrText.Contains(".")
+        If vchrKey = "-"c AndAlso vbolNegative Then Return True
+        If vchrKey = " "c Then Return vbolSpace
+        Return vbolAlpha
+    End Function
+End Module
+
+''' <summary>
+''' A text box that takes only the kinds of characters its Allow flags name, and tells whether its
+''' text differs from the value it was given (ValueOriginal).
+''' </summary>
+Public Class TextBox
+    Inherits System.Windows.Forms.TextBox
+
+    Public AllowAlpha As Boolean = True
+    Public AllowNumeric As Boolean = True
+    Public AllowDecimal As Boolean = True
+    Public AllowSpace As Boolean = True
+    Public AllowNegative As Boolean = True
+    Public ValueOriginal As Object
+
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal vobjContainer As IContainer)
+        vobjContainer.Add(Me)
+    End Sub
+
+    Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        If Not IsAllowed(e.KeyChar, Text, AllowAlpha, AllowNumeric, AllowDecimal, AllowSpace, AllowNegative) Then e.Handled = True
+        MyBase.OnKeyPress(e)
+    End Sub
+
+    Public Function HasValueChanged() As Boolean
+        Return Text <> If(ValueOriginal Is Nothing, "", ValueOriginal.ToString)
+    End Function
+End Class
