@@ -6,8 +6,18 @@ set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 
+# Beside each App_Main.exe: the user32 stand-in, and a Mono launcher named App_Main (a link to, or
+# a copy of, Mono itself). Mono names another process after its executable file, so started
+# through the launcher the program has the process name it has on Windows, which the check for a
+# copy already running (StartModule.IsApplicationOpen) looks for.
 build() {
     dotnet build tests/Tests.vbproj -nologo -v quiet
+    local mono_binary
+    mono_binary=$(readlink -f "$(command -v mono)")
+    for bin in out/bin out/test/bin; do
+        gcc -shared -fPIC -O2 -o $bin/libuser32.so stubs/user32/user32.c -lX11
+        [ -x $bin/App_Main ] || ln "$mono_binary" $bin/App_Main 2>/dev/null || cp "$mono_binary" $bin/App_Main
+    done
 }
 
 # The program's data folder is out/: a fresh install gets the base database there.
@@ -24,13 +34,13 @@ case "${1:-}" in
     test)
         build
         cd out/test/bin
-        xvfb-run -a mono xunit.console.exe Tests.dll -parallel none
+        xvfb-run -a mono xunit.console.exe Tests.dll -parallel none -noshadow
         ;;
     journal)
         build
         layout
         cd out/bin
-        screen mono App_Main.exe
+        screen ./App_Main App_Main.exe
         ;;
     *)
         echo "usage: $0 test | journal" >&2

@@ -3,7 +3,15 @@
 ''' the front.
 ''' </summary>
 Public Module Win32API
-    Public Declare Function FindWindow Lib "user32" (ByVal vstrClassName As String, ByVal vstrWindowName As String) As Integer
-    Public Declare Function ShowWindow Lib "user32" (ByVal vintWindow As Integer, ByVal vintCommand As Integer) As Integer
-    Public Declare Function SetForegroundWindow Lib "user32" (ByVal vintWindow As Integer) As Integer
+    <Runtime.InteropServices.DllImport("user32")>
+    Public Function FindWindow(ByVal vstrClassName As String, ByVal vstrWindowName As String) As Integer
+    End Function
+
+    <Runtime.InteropServices.DllImport("user32")>
+    Public Function ShowWindow(ByVal vintWindow As Integer, ByVal vintCommand As Integer) As Integer
+    End Function
+
+    <Runtime.InteropServices.DllImport("user32")>
+    Public Function SetForegroundWindow(ByVal vintWindow As Integer) As Integer
+    End Function
 End Module
