@@ -9,7 +9,6 @@ Public Class Info
     Private ReadOnly mobjImage As Image
 
     Public Sub New(ByVal vobjImage As Image)
-        If vobjImage Is Nothing Then Throw New ArgumentNullException("vobjImage")
         mobjImage = vobjImage
     End Sub
 
