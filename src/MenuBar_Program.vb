@@ -150,7 +150,7 @@ Public Class MenuBar_Program
                 "BUCKSPY" & "-" & Date.Now.ToString("yyyyMMdd-HHmmss") & ".bak"
 
             '  Backup the database
-            System.IO.File.Copy(mobjApp.DirLocal & "\" & "BUCKSPY" & ".db", strFileName_Backup)
+            System.IO.File.Copy(mobjApp.DirDatabase & "\" & "BUCKSPY" & ".db", strFileName_Backup)
 
             objDlgProgressIndicator.Close()
 
@@ -652,7 +652,7 @@ Public Class MenuBar_Program
                 Dim objBmp As System.Drawing.Bitmap
 
                 objAssembly = System.Reflection.Assembly.GetExecutingAssembly()
-                objStream = objAssembly.GetManifestResourceStream("App_Main.Buck Spy logo REV copy.gif")
+                objStream = objAssembly.GetManifestResourceStream("App_Main.RenroVex logo REV copy.gif")
 
                 '  Get the image.
                 If Not objStream Is Nothing Then

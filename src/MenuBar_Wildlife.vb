@@ -152,7 +152,7 @@ Public Class MenuBar_Wildlife
             ' The backup name carries a timestamp to the second, in the form yyyyMMdd-HHmmss.
             ' File.Copy does not overwrite, so a second backup within the same second throws. A
             ' missing BUCKSPY.db also throws. Both cases go to HandleError below.
-            System.IO.File.Copy(mobjApp.DirLocal & "\BUCKSPY.db", mobjApp.DirLocal & "\BUCKSPY-" & Date.Now.ToString("yyyyMMdd-HHmmss") & ".bak")
+            System.IO.File.Copy(mobjApp.DirDatabase & "\BUCKSPY.db", mobjApp.DirLocal & "\BUCKSPY-" & Date.Now.ToString("yyyyMMdd-HHmmss") & ".bak")
         Catch vobjException As Exception
             mobjApp.HandleError(vobjException, mobjParentForm)
         Finally

@@ -286,7 +286,7 @@ Public Class dlgAdminBackupOffsite
 
                 'Copy the database
                 If Me.ctlTrial_Yes.Checked Then
-                    System.IO.File.Copy(BS_BO_App_Main.Global.mobjApp.DirLocal() & "\RENROVEX.db", lstrFileName_BAK)
+                    System.IO.File.Copy(BS_BO_App_Main.Global.mobjApp.DirDatabase & "\BUCKSPY.db", lstrFileName_BAK)
                     lstrFileName_ZIP = lstrFileName_BAK.Substring(0, lstrFileName_BAK.LastIndexOf("."))
                     Dim lobjFiles(1) As String
                     lobjFiles(0) = lstrFileName_BAK

@@ -114,7 +114,7 @@ Public Class dlgOptions : Inherits FormDialog
       End If
 
       'Copy the file over to the new location
-      File.Copy(ctlPathDatabase_Current.Text & "\RENROVEX.db", ctlPathDatabase_New.Text & "\RENROVEX.db")
+      File.Copy(ctlPathDatabase_Current.Text & "\BUCKSPY.db", ctlPathDatabase_New.Text & "\BUCKSPY.db")
 
       'Close the database connection and collect garbage
       [Global].mobjConnection.Database.ConnectionClose()
@@ -129,9 +129,9 @@ Public Class dlgOptions : Inherits FormDialog
       SetupDBConnection()
 
       'Delete the database
-      File.SetAttributes(ctlPathDatabase_Current.Text & "\RENROVEX.db", FileAttributes.Normal)
+      File.SetAttributes(ctlPathDatabase_Current.Text & "\BUCKSPY.db", FileAttributes.Normal)
       Try
-        File.Delete(ctlPathDatabase_Current.Text & "\RENROVEX.db")
+        File.Delete(ctlPathDatabase_Current.Text & "\BUCKSPY.db")
       Catch
       End Try
 
@@ -157,8 +157,8 @@ Public Class dlgOptions : Inherits FormDialog
       lstrMessage = "The directory location of the database specified doesn't exist."
       lobjFile = ctlPathDatabase_Current
     Else
-      If Not (File.Exists(ctlPathDatabase_Current.Text & "\RENROVEX.db")) Then
-        lstrMessage = "The RENROVEX.db database is not located in the '" & _
+      If Not (File.Exists(ctlPathDatabase_Current.Text & "\BUCKSPY.db")) Then
+        lstrMessage = "The BUCKSPY.db database is not located in the '" & _
         ctlPathDatabase_Current.Text & "' directory."
         lobjFile = ctlPathDatabase_Current
       End If
@@ -166,8 +166,8 @@ Public Class dlgOptions : Inherits FormDialog
 
     'New path location for the database
     If Not (ctlPathDatabase_New.Text = Nothing Or Len(Trim(ctlPathDatabase_New.Text)) = 0) Then
-      If File.Exists(ctlPathDatabase_New.Text & "\RENROVEX.db") Then
-        lstrMessage = "A RENROVEX.db database is already located in the '" & _
+      If File.Exists(ctlPathDatabase_New.Text & "\BUCKSPY.db") Then
+        lstrMessage = "A BUCKSPY.db database is already located in the '" & _
         ctlPathDatabase_New.Text & "' directory."
         lobjFile = ctlPathDatabase_New
       End If

@@ -1,16 +1,54 @@
-''' <summary>A time entry: an exact time (ctlTimeExact) or a time of day to choose (ctlTimeSelection).</summary>
+''' <summary>
+''' A time entry that shows one of two boxes: an exact time (ctlTimeExact: the up and down arrows
+''' step the selected hour, minute or second, and its check box says whether a time is given) or a
+''' time of day chosen from the quarter hours of a day (ctlTimeSelection). Value is the time as
+''' short time text, as the entry tables keep it, or Nothing; it follows the box changed last.
+''' </summary>
 Public Class Time
     Inherits System.Windows.Forms.UserControl
 
-    Public ctlTimeExact As New BS_CTRL_Base.TextBox
-    Public ctlTimeSelection As New BS_CTRL_Base.ComboBox
+    Public WithEvents ctlTimeExact As New System.Windows.Forms.DateTimePicker
+    Public WithEvents ctlTimeSelection As New BS_CTRL_Base.ComboBox
     Public ValueOriginal As Object
+
+    Private mobjValue As Object
+    Private mbolSetting As Boolean
+
+    Public Sub New()
+        ctlTimeExact.Format = DateTimePickerFormat.Time
+        ctlTimeExact.ShowUpDown = True
+        ctlTimeExact.ShowCheckBox = True
+        ctlTimeExact.Checked = False
+        ctlTimeExact.Dock = DockStyle.Fill
+        ctlTimeSelection.Dock = DockStyle.Fill
+        ctlTimeSelection.AutoComplete = True
+        ctlTimeSelection.LimitToList = True
+        For lintQuarter As Integer = 0 To 95
+            ctlTimeSelection.Items.Add(Date.Today.AddMinutes(lintQuarter * 15).ToShortTimeString)
+        Next
+        Controls.AddRange(New Control() {ctlTimeExact, ctlTimeSelection})
+        Size = New Size(124, 20)
+    End Sub
 
     Public Property Value() As Object
         Get
-        Throw New NotImplementedException("Program > Options")
+            Return mobjValue
         End Get
         Set(ByVal vobjValue As Object)
+            mbolSetting = True
+            ctlTimeExact.Checked = IsDate(vobjValue)
+            If ctlTimeExact.Checked Then ctlTimeExact.Value = Date.Today.Add(CDate(vobjValue).TimeOfDay)
+            ctlTimeSelection.Text = If(IsDate(vobjValue), CDate(vobjValue).ToShortTimeString, "")
+            mbolSetting = False
+            mobjValue = If(IsDate(vobjValue), CObj(CDate(vobjValue).ToShortTimeString), Nothing)
         End Set
     End Property
+
+    Private Sub ctlTimeExact_ValueChanged(ByVal vobjSender As Object, ByVal vobjEventArgs As EventArgs) Handles ctlTimeExact.ValueChanged
+        If Not mbolSetting Then mobjValue = If(ctlTimeExact.Checked, CObj(ctlTimeExact.Value.ToShortTimeString), Nothing)
+    End Sub
+
+    Private Sub ctlTimeSelection_TextChanged(ByVal vobjSender As Object, ByVal vobjEventArgs As EventArgs) Handles ctlTimeSelection.TextChanged
+        If Not mbolSetting Then mobjValue = If(ctlTimeSelection.Text.Length = 0, Nothing, CObj(ctlTimeSelection.Text))
+    End Sub
 End Class
