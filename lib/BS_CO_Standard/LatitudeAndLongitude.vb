@@ -40,6 +40,14 @@ Public Class LatitudeAndLongitude
         End Set
     End Property
 
+    ''' <summary>
+    ''' A form that scales to its font (AutoScaleBaseSize) moves the control but leaves its size and
+    ''' boxes alone: the form places the boxes and marks in pixels (Setup_LatitudeLongitude).
+    ''' </summary>
+    Protected Overrides Sub ScaleCore(ByVal vsngX As Single, ByVal vsngY As Single)
+        Location = New Point(CInt(Left * vsngX), CInt(Top * vsngY))
+    End Sub
+
     ''' <summary>Lays out one row at vintTop; the boxes after the title sit on the same line.</summary>
     Private Sub AddRow(ByVal vstrTitle As String, ByVal vctlTitle As BS_CTRL_Base.Label, ByVal vintTop As Integer, ByVal vctlDecimal As BS_CTRL_Base.TextBox, ByVal vctlDegrees As BS_CTRL_Base.TextBox, ByVal vctlDegreesMark As BS_CTRL_Base.Label, ByVal vctlMinutes As BS_CTRL_Base.TextBox, ByVal vctlMinutesMark As BS_CTRL_Base.Label, ByVal vctlSeconds As BS_CTRL_Base.TextBox, ByVal vctlSecondsMark As BS_CTRL_Base.Label)
         vctlTitle.Text = vstrTitle
