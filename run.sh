@@ -20,9 +20,13 @@ build() {
     done
 }
 
-# The program's data folder is out/: a fresh install gets the base database there.
+# The program's data folder is out/: a fresh install gets the base database there (or in the
+# folder the settings name, once Options has moved it).
 layout() {
-    [ -f out/BUCKSPY.db ] || sqlite3 out/BUCKSPY.db < db/base.sql
+    local folder
+    folder=$(sed -n 's/^DATABASE_PATH=//p' out/App_Main.exe.ini 2>/dev/null | tr -d '\r')
+    folder=${folder:-out}
+    [ -f "$folder/BUCKSPY.db" ] || sqlite3 "$folder/BUCKSPY.db" < db/base.sql
 }
 
 # Without a screen, the program runs on a virtual one.

@@ -26,6 +26,8 @@ Public Class PictureBox
     Private mstrTitle As String
     Private mbolPerformBestFit As Boolean
     Private mbolFocus As Boolean
+    Private mobjPainted As Image
+    Private mobjPaintedSource As Image
 
     Public Event ImageClick(ByVal vobjSender As Object)
     Public Event ImageDisplayProperties(ByVal vobjSender As Object)
@@ -113,9 +115,9 @@ Public Class PictureBox
             Dim ldblScale As Double = Math.Min(lobjArea.Width / Image.Width, lobjArea.Height / Image.Height)
             Dim lintWidth As Integer = CInt(Image.Width * ldblScale)
             Dim lintHeight As Integer = CInt(Image.Height * ldblScale)
-            e.Graphics.DrawImage(Image, (lobjArea.Width - lintWidth) \ 2, (lobjArea.Height - lintHeight) \ 2, lintWidth, lintHeight)
+            e.Graphics.DrawImage(PaintedImage(), (lobjArea.Width - lintWidth) \ 2, (lobjArea.Height - lintHeight) \ 2, lintWidth, lintHeight)
         Else
-            e.Graphics.DrawImage(Image, -mobjScrollH.Value, -mobjScrollV.Value, Image.Width, Image.Height)
+            e.Graphics.DrawImage(PaintedImage(), -mobjScrollH.Value, -mobjScrollV.Value, Image.Width, Image.Height)
         End If
         If Not String.IsNullOrEmpty(mstrTitle) Then
             Dim lobjFont As Font = If(mbolFocus, If(FontTitleFocus, Font), If(FontTitleDefault, Font))
@@ -126,6 +128,20 @@ Public Class PictureBox
             System.Windows.Forms.TextRenderer.DrawText(e.Graphics, mstrTitle, lobjFont, lobjStrip, If(mbolFocus, ColorTitleFocus, ColorTitleDefault), System.Windows.Forms.TextFormatFlags.HorizontalCenter Or System.Windows.Forms.TextFormatFlags.EndEllipsis)
         End If
     End Sub
+
+    ''' <summary>
+    ''' The image as it is painted: a 24-bit image (a JPEG as read from its file) is painted from a
+    ''' 32-bit copy, since Mono's GDI+ paints no 24-bit image on the screen.
+    ''' </summary>
+    Private Function PaintedImage() As Image
+        If Image.PixelFormat <> Imaging.PixelFormat.Format24bppRgb Then Return Image
+        If mobjPaintedSource IsNot Image Then
+            If mobjPainted IsNot Nothing Then mobjPainted.Dispose()
+            mobjPainted = New Bitmap(Image)
+            mobjPaintedSource = Image
+        End If
+        Return mobjPainted
+    End Function
 
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
         MyBase.OnResize(e)
