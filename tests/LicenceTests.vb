@@ -47,7 +47,7 @@ Public Class LicenceTests
 
     <Fact>
     Public Sub OkIsEnabledOnlyForACompleteCodeOrATrialChoice()
-        Install.Updated()
+        Install.Fresh()
         Dim lobjEnabled As New List(Of Boolean)
         Using lobjDialogs As New Dialogs(Function(vfrmForm)
                                              Dim lfrmDialog = TryCast(vfrmForm, dlgProductActivation)
@@ -73,7 +73,7 @@ Public Class LicenceTests
 
     <Fact>
     Public Sub PasteFillsTheBoxesOnlyWithA36CharacterCode()
-        Install.Updated()
+        Install.Fresh()
         Dim lobjBoxes As New List(Of String)
         Using lobjDialogs As New Dialogs(Function(vfrmForm)
                                              Dim lfrmDialog = TryCast(vfrmForm, dlgProductActivation)
