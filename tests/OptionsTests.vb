@@ -72,7 +72,7 @@ Public Class OptionsTests
     <Fact>
     Public Sub ReportLogoIsStoredAsAThumbnailShownAgainAndDeleted()
         Install.Updated()
-        Dim lstrFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "options-logo.bmp")
+        Dim lstrFile As String = IO.Path.Combine(Install.DirLocal, "options-logo.bmp")
         Using lobjImage As New Bitmap(400, 200)
             lobjImage.Save(lstrFile, Imaging.ImageFormat.Bmp)
         End Using
@@ -122,7 +122,7 @@ Public Class OptionsTests
                                                  Return True
                                              ElseIf f.GetType.Name = "DialogForm" AndAlso vstrFile IsNot Nothing Then
                                                  f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = vstrFile
-                                                 f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                                 f.BeginInvoke(New MethodInvoker(Sub() f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()))
                                                  Return True
                                              End If
                                              Return False
