@@ -33,12 +33,13 @@ Public Class dlgJournalOpen
     ''' </summary>
     Public Overrides Sub InfoDelete(ByVal vobjSender As Object)
 
-        ' The array is declared with bound 52, so it has slots 0 to 52. The loop below stops at
-        ' GetUpperBound(0) - 1 = 51, so slot 52 is never run. A new statement must go in a slot
-        ' from 0 to 51, or the bound must be raised. Child tables come before the tables they hang
-        ' off. Each image original and thumbnail delete reads its IDs through a subquery on its
-        ' images table, so it must run before that images table is emptied.
-        Dim mstrCmdText(52) As String
+        ' The array is declared with bound 53, so it has slots 0 to 53. The loop below stops at
+        ' GetUpperBound(0) - 1 = 52, so slot 53 is never run. A new statement must go in a slot
+        ' from 0 to 52, or the bound must be raised. Child tables come before the tables they hang
+        ' off, except DIR_PERSON_IMAGES in the last slot (the tables have no foreign keys). Each
+        ' image original and thumbnail delete reads its IDs through a subquery on its images
+        ' table, so it must run before that images table is emptied.
+        Dim mstrCmdText(53) As String
         Dim intCmd As Integer
         Dim lobjDatabase As BS_COMM_CO.Database
         Dim lobjCommand As IDbCommand
@@ -173,7 +174,7 @@ Public Class dlgJournalOpen
         mstrCmdText(37) = "DELETE FROM DIR_PERSON_PERSONAL WHERE JOURNAL_ID = @JOURNAL"
 
         'DIR_PERSON_IMAGES
-        mstrCmdText(41) = "DELETE FROM DIR_PERSON_IMAGES WHERE JOURNAL_ID = @JOURNAL"
+        mstrCmdText(52) = "DELETE FROM DIR_PERSON_IMAGES WHERE JOURNAL_ID = @JOURNAL"
 
         'DIR_PERSON
         mstrCmdText(38) = "DELETE FROM DIR_PERSON WHERE JOURNAL_ID = @JOURNAL"
@@ -187,7 +188,7 @@ Public Class dlgJournalOpen
 
         'DIR_PROPERTY_IMAGES_THUMBNAIL
         mstrCmdText(41) = "DELETE FROM DIR_PROPERTY_IMAGES_THUMBNAIL WHERE IMAGE_ID IN " & _
-                        "(SELECT IMAGE_ORIGINAL FROM DIR_PROPERTY_IMAGES WHERE JOURNAL_ID = @JOURNAL)"
+                        "(SELECT IMAGE_THUMBNAIL FROM DIR_PROPERTY_IMAGES WHERE JOURNAL_ID = @JOURNAL)"
 
         'DIR_PROPERTY_IMAGES 
         mstrCmdText(42) = "DELETE FROM DIR_PROPERTY_IMAGES WHERE JOURNAL_ID = @JOURNAL"
@@ -404,6 +405,7 @@ Public Class dlgJournalOpen
             If ctlJournals.SelectedItems.Count > 0 Then
 
                 lintJournal_Id = CInt(ctlJournals.SelectedItems(0).SubItems(2).Text)
+                mintJournal_ID = lintJournal_Id
 
                 '*****************************************************************************************************************
                 'Any journal deletions must go through this section of code first because of where the user can have multiple journals open
@@ -432,8 +434,6 @@ Public Class dlgJournalOpen
                             ldlgProgress.TopMost = True
                             ldlgProgress.ctlAuto.Enabled = True
                             ldlgProgress.Show()
-                            ' Unlike the click handler, this path does not set mintJournal_ID from
-                            ' lintJournal_Id before calling InfoDelete.
                             Me.InfoDelete(Me)
 
                             Me.InfoRefresh(Me)

@@ -40,12 +40,13 @@ Public Class mdpMain
 
 		'Wildlife Deer - Harvests Addition
 		mobjMenuBar_Program.AddMenuItem(ctlMainMenu, 0)
-		' Positions 0 to 3 fix the order of the top-level menus. The Help menu is added later in
-		' Load without a position.
+		' Positions 0 to 3 fix the order of the top-level menus, and Edit then goes in at 1, after
+		' Program. The Help menu is added later in Load without a position.
 		mobjMenuBar_Wildlife.AddMenuItem(ctlMainMenu, 1)
 
 		mobjMenuBar_Forms.AddMenuItem(ctlMainMenu, 2)
 		mobjMenuBar_Window.AddMenuItem(ctlMainMenu, 3)
+		mobjMenuBar_Edit.AddMenuItem(ctlMainMenu, 1)
 
 		' Set which background picture will be shown
 		Dim lobjINIFile As New INIFile

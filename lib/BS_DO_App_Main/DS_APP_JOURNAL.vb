@@ -14,6 +14,24 @@ Public Class DS_APP_JOURNAL
             MyBase.New(vobjBuilder)
         End Sub
 
+        Public ReadOnly Property COMMENT() As Object
+            Get
+                Return Me("COMMENT")
+            End Get
+        End Property
+
+        Public ReadOnly Property DATE_CREATED() As Object
+            Get
+                Return Me("DATE_CREATED")
+            End Get
+        End Property
+
+        Public ReadOnly Property DATE_LC() As Object
+            Get
+                Return Me("DATE_LC")
+            End Get
+        End Property
+
         Public ReadOnly Property NAME_OF_JOURNAL() As Object
             Get
                 Return Me("NAME_OF_JOURNAL")

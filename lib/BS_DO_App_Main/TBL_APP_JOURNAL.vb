@@ -16,4 +16,8 @@ Public Class TBL_APP_JOURNAL
             New String() {"JOURNAL_ID"}, _
             New Object() {vobjADDRESS_CITY, vobjADDRESS_STATE, vobjADDRESS_STREET, vobjDATE_CREATED, vobjDATE_LC, vobjOWNER_EMAIL, vobjOWNER_FIRSTNAME, vobjOWNER_LASTNAME, vobjIMAGE_ID, vobjIMAGE_JOURNAL_ID, vobjJOURNAL_DESC, vobjPROPERTY_ID, vobjPROPERTY_JOURNAL_ID, vobjCOMMENT, vobjJOURNAL_ID, vobjNAME_OF_JOURNAL, vobjPASSWORD, vobjTYPEJOURNAL_ID}, vbolInsert)
     End Sub
+
+    Public Function GetNextPrimaryKey() As Object
+        Return NextKey("JOURNAL_ID", New String() {}, New Object() {})
+    End Function
 End Class
