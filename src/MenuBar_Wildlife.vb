@@ -45,8 +45,8 @@ Public Class MenuBar_Wildlife
         Dim bolEnabled As Boolean = False
 
         ' Only product type IDs from 4000 up to 4999 show the menu. For example, 4000 and 4999
-        ' show it, and 3999 and 5000 hide it. This is checked only once, at construction, and it
-        ' sets visibility only. Enabling is controlled by DisableMenuItems.
+        ' show it, and 3999 and 5000 hide it. At construction the product type is not loaded yet,
+        ' so DisableMenuItems decides it again once it is. Enabling is controlled there too.
         If (mobjApp.PRODUCT_TYPE_ID >= 4000 And mobjApp.PRODUCT_TYPE_ID < 5000) Then bolEnabled = True
 
         ' Every item must exist before the AddRange calls below. Each array takes the references
@@ -126,13 +126,14 @@ Public Class MenuBar_Wildlife
     ''' <summary>
     ''' The reason is matched case-insensitively. Any reason not listed leaves the current state
     ''' unchanged. A Nothing reason throws on ToUpper. Only the top item is toggled, which blocks or
-    ''' allows all of its submenus together.
+    ''' allows all of its submenus together. Its visibility follows the product type loaded by then.
     ''' </summary>
     Public Sub DisableMenuItems(ByVal rstrReason As String)
 
         ' The following are valid reasons.
         ' 1. No Journals
 
+        mctlMenuBarItem_Journal.Visible = (mobjApp.PRODUCT_TYPE_ID >= 4000 And mobjApp.PRODUCT_TYPE_ID < 5000)
         Select Case rstrReason.ToUpper
             ' This reason re-enables the menu despite the method's name.
             Case "ENABLE"

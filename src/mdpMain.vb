@@ -278,12 +278,12 @@ Public Class mdpMain
 
 				Call Execute_UpdateDatabase()
 
-				' take away the journal menu items if there are no journals
-				Call DisableMenuItems()
-
 				Call Execute_CleanUp()
 
 				InfoRefresh(Me)
+
+				' take away the journal menu items if there are no journals
+				Call DisableMenuItems()
 
 				Cursor.Current = Cursors.Default
 

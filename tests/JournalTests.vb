@@ -1,13 +1,12 @@
-''' <summary>New Journal, Open Journal (password, delete), the journal window and the Edit menu.</summary>
-Public Class JournalTests
+''' <summary>The journal program started on an updated database, registered as a product of a given type.</summary>
+Public MustInherit Class MainWindowTests
     Implements IDisposable
 
-    Private mfrmMain As mdpMain
+    Protected mfrmMain As mdpMain
 
-    ''' <summary>The program started on an updated database with a full registration.</summary>
-    Public Sub New()
+    Protected Sub New(ByVal vintProductType As Integer)
         Install.Updated()
-        Install.Register(2000, Date.Now)
+        Install.Register(vintProductType, Date.Now)
         mfrmMain = New mdpMain
         Using lobjDialogs As New Dialogs
             mfrmMain.Show()
@@ -20,7 +19,7 @@ Public Class JournalTests
         End Using
     End Sub
 
-    Private Function Item(ByVal ParamArray vastrPath() As String) As Windows.Forms.MenuItem
+    Protected Function Item(ByVal ParamArray vastrPath() As String) As Windows.Forms.MenuItem
         Dim lobjItems As Menu.MenuItemCollection = mfrmMain.ctlMainMenu.MenuItems
         Dim lobjItem As Windows.Forms.MenuItem = Nothing
         For Each lstrText As String In vastrPath
@@ -31,7 +30,7 @@ Public Class JournalTests
     End Function
 
     ''' <summary>Program > Open Journal, choosing vstrName in the list (with vbolDelete ticked).</summary>
-    Private Function OpenJournal(ByVal vstrName As String, Optional ByVal vobjAnswer As Func(Of Form, Boolean) = Nothing, Optional ByVal vbolDelete As Boolean = False) As List(Of String)
+    Protected Function OpenJournal(ByVal vstrName As String, Optional ByVal vobjAnswer As Func(Of Form, Boolean) = Nothing, Optional ByVal vbolDelete As Boolean = False) As List(Of String)
         Using lobjDialogs As New Dialogs(Function(f)
                                              If TypeOf f Is dlgJournalOpen Then
                                                  Dim lfrmOpen As dlgJournalOpen = CType(f, dlgJournalOpen)
@@ -48,9 +47,18 @@ Public Class JournalTests
         End Using
     End Function
 
-    Private Function Journals() As String
+    Protected Function Journals() As String
         Return String.Join(",", mfrmMain.MdiChildren.Select(Function(o) CStr(o.Tag)))
     End Function
+End Class
+
+''' <summary>New Journal, Open Journal (password, delete), the journal window and the Edit menu.</summary>
+Public Class JournalTests
+    Inherits MainWindowTests
+
+    Public Sub New()
+        MyBase.New(2000)
+    End Sub
 
     <Fact>
     Public Sub NewJournalInsertsTheRowAndOpensItsWindow()

@@ -51,11 +51,33 @@ Public Class MenuBar
         If lobjMenu IsNot Nothing AndAlso lobjMenu.MenuItems.Contains(mctlMenuBarItem_Journal) Then lobjMenu.MenuItems.Remove(mctlMenuBarItem_Journal)
     End Sub
 
+    ''' <summary>Opens the chosen directory, or the reports, of the journal mintJournal_ID.</summary>
     Private Sub mctlMenuBarItem_Journal_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As EventArgs) Handles mctlMenuBarItem_Journal_Directories_TaskTypes.Click, _
         mctlMenuBarItem_Journal_Directories_Locations.Click, mctlMenuBarItem_Journal_Directories_People.Click, mctlMenuBarItem_Journal_Directories_Properties.Click, _
         mctlMenuBarItem_Journal_Directories_TrackingNos.Click, mctlMenuBarItem_Journal_Directories_WildlifeTypes.Click, mctlMenuBarItem_Journal_Reports.Click
         Try
-            Throw New NotImplementedException("Directories and the directory reports (All Journals menu and the journal's menu)")
+            Dim lfrmDirectory As BS_CO_Wildlife.mdcDirectory
+            If vobjSender Is mctlMenuBarItem_Journal_Directories_TaskTypes Then
+                lfrmDirectory = New BS_CO_Land_Management.mdcDirTaskType
+            ElseIf vobjSender Is mctlMenuBarItem_Journal_Directories_Locations Then
+                lfrmDirectory = New BS_CO_Wildlife.mdcDirLocation
+            ElseIf vobjSender Is mctlMenuBarItem_Journal_Directories_People Then
+                lfrmDirectory = New BS_CO_Wildlife.mdcDirPerson
+            ElseIf vobjSender Is mctlMenuBarItem_Journal_Directories_Properties Then
+                lfrmDirectory = New BS_CO_Wildlife.mdcDirProperty
+            ElseIf vobjSender Is mctlMenuBarItem_Journal_Directories_TrackingNos Then
+                lfrmDirectory = New BS_CO_Wildlife.mdcDirTrackingNos
+                CType(lfrmDirectory, BS_CO_Wildlife.mdcDirTrackingNos).mbolTypeSelect = True
+            ElseIf vobjSender Is mctlMenuBarItem_Journal_Directories_WildlifeTypes Then
+                lfrmDirectory = New BS_CO_Wildlife.mdcDirWildlifeType
+            Else
+                lfrmDirectory = New BS_CO_Wildlife.mdcDirReports
+                CType(lfrmDirectory, BS_CO_Wildlife.mdcDirReports).mintJOURNAL_ID = mintJournal_ID
+            End If
+            lfrmDirectory.Values.Add(mintJournal_ID)
+            ' As from the All Journals menu: the directories open a row for editing on double-click.
+            lfrmDirectory.mbolListView_DoubleClick_OpenEdit = Not TypeOf lfrmDirectory Is BS_CO_Wildlife.mdcDirReports
+            lfrmDirectory.ShowDialog(mobjParentForm)
         Catch lobjException As Exception
             mobjApp.HandleError(lobjException, mobjParentForm)
         End Try
