@@ -1,8 +1,8 @@
-''' <summary>A blank field form to print.</summary>
+''' <summary>A blank habitat work form (APP_ENTRY_LANDMANAGEMENT).</summary>
 Public Class RPT_LM_HABITAT
-    Inherits System.Drawing.Printing.PrintDocument
+    Inherits RPT_FieldForm
 
-    Protected Overrides Sub OnPrintPage(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Throw New NotImplementedException("Forms menu: the printable field forms and the report viewer")
+    Public Sub New()
+        MyBase.New("Habitat Management", "Location", "Task Type", "Acres", "Hours", "Cost")
     End Sub
 End Class

@@ -1,8 +1,8 @@
-''' <summary>A blank field form to print.</summary>
+''' <summary>A blank location form (DIR_LOCATION).</summary>
 Public Class RPT_LOCATION
-    Inherits System.Drawing.Printing.PrintDocument
+    Inherits RPT_FieldForm
 
-    Protected Overrides Sub OnPrintPage(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Throw New NotImplementedException("Forms menu: the printable field forms and the report viewer")
+    Public Sub New()
+        MyBase.New("Location", "Location Name", "Location Type", "Latitude", "Longitude")
     End Sub
 End Class

@@ -1,8 +1,8 @@
-''' <summary>A blank field form to print.</summary>
+''' <summary>A blank deer harvest form: the wildlife harvest's fields (APP_ENTRY_WILDLIFE_HARVESTINFO).</summary>
 Public Class RPT_WILDLIFE_DEER_HARVEST
-    Inherits System.Drawing.Printing.PrintDocument
+    Inherits RPT_FieldForm
 
-    Protected Overrides Sub OnPrintPage(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Throw New NotImplementedException("Forms menu: the printable field forms and the report viewer")
+    Public Sub New()
+        MyBase.New("Deer Harvest", RPT_WILDLIFE_GENERAL_HARVEST.HarvestFields)
     End Sub
 End Class

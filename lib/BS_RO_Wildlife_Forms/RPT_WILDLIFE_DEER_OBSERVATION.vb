@@ -1,8 +1,8 @@
-''' <summary>A blank field form to print.</summary>
+''' <summary>A blank deer observation form (APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS).</summary>
 Public Class RPT_WILDLIFE_DEER_OBSERVATION
-    Inherits System.Drawing.Printing.PrintDocument
+    Inherits RPT_FieldForm
 
-    Protected Overrides Sub OnPrintPage(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Throw New NotImplementedException("Forms menu: the printable field forms and the report viewer")
+    Public Sub New()
+        MyBase.New("Deer Observation", "Time Observed", "Tracking No", "Gender", "Estimated Age (Years)", "Estimated Age (Weeks)", "Antler Score (B&C, Unofficial)", "Sighting Distance", "Movement")
     End Sub
 End Class

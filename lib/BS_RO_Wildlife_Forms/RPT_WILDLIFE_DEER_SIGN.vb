@@ -1,8 +1,8 @@
-''' <summary>A blank field form to print.</summary>
+''' <summary>A blank deer sign form (APP_ENTRY_WILDLIFE_DEER_SIGN).</summary>
 Public Class RPT_WILDLIFE_DEER_SIGN
-    Inherits System.Drawing.Printing.PrintDocument
+    Inherits RPT_FieldForm
 
-    Protected Overrides Sub OnPrintPage(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Throw New NotImplementedException("Forms menu: the printable field forms and the report viewer")
+    Public Sub New()
+        MyBase.New("Deer Sign", "Sign Type", "Sign Size", "Sign Direction", "Sign Age")
     End Sub
 End Class

@@ -1,8 +1,8 @@
-''' <summary>A blank field form to print.</summary>
+''' <summary>A blank wildlife observation form (APP_ENTRY_WILDLIFE_GENERAL_OBSERVATIONS).</summary>
 Public Class RPT_WILDLIFE_GENERAL_OBSERVATION
-    Inherits System.Drawing.Printing.PrintDocument
+    Inherits RPT_FieldForm
 
-    Protected Overrides Sub OnPrintPage(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Throw New NotImplementedException("Forms menu: the printable field forms and the report viewer")
+    Public Sub New()
+        MyBase.New("Wildlife Observation", "Wildlife", "Number Observed", "Time Observed", "Activity", "Direction of Travel")
     End Sub
 End Class

@@ -1,0 +1,74 @@
+''' <summary>
+''' A blank field form, printed to be filled in by hand in the field: its title, a line each for
+''' the date, the person and the property, a line for each field the form names (the columns of the
+''' table its entries go into), and a box for the notes, a column every entry table has.
+''' </summary>
+Public MustInherit Class RPT_FieldForm
+    Inherits PrintDocument
+
+    ''' <summary>The font of the form's title.</summary>
+    Public Shared ReadOnly TitleFont As New Font(FontFamily.GenericSansSerif, 18, FontStyle.Bold)
+    Private Shared ReadOnly mobjLabelFont As New Font(FontFamily.GenericSansSerif, 11)
+
+    ''' <summary>Height of one hand-written line, in hundredths of an inch (the page's unit).</summary>
+    Private Const csngRow As Single = 40
+
+    Private ReadOnly mstrTitle As String
+    Private ReadOnly mobjFields As New List(Of String)(New String() {"Date", "Person", "Property"})
+
+    Protected Sub New(ByVal vstrTitle As String, ByVal ParamArray vstrFields() As String)
+        mstrTitle = vstrTitle
+        mobjFields.AddRange(vstrFields)
+        DocumentName = vstrTitle
+    End Sub
+
+    ''' <summary>Draws the whole form on one page, within the page's margins.</summary>
+    Protected Overrides Sub OnPrintPage(ByVal e As PrintPageEventArgs)
+        MyBase.OnPrintPage(e)
+        Dim lobjGraphics As Graphics = e.Graphics
+        Dim lobjArea As Rectangle = e.MarginBounds
+        Dim lsngLabelHeight As Single = mobjLabelFont.GetHeight(100)
+        Dim lsngLabelRight As Single = 0
+        Dim lsngY As Single = lobjArea.Top
+
+        lobjGraphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+
+        ' The title, centred, over a rule across the page.
+        DrawText(lobjGraphics, mstrTitle, TitleFont, New RectangleF(lobjArea.Left, lsngY, lobjArea.Width, TitleFont.GetHeight(100)), StringAlignment.Center)
+        lsngY += TitleFont.GetHeight(100) + 8
+        lobjGraphics.DrawLine(Pens.Black, lobjArea.Left, lsngY, lobjArea.Right, lsngY)
+
+        ' A label per field, then each field's line from after the widest label to the right margin.
+        Dim lsngTop As Single = lsngY
+        For lintField As Integer = 1 To mobjFields.Count
+            lsngY = lsngTop + csngRow * lintField
+            lsngLabelRight = Math.Max(lsngLabelRight, DrawText(lobjGraphics, mobjFields(lintField - 1) & ":", mobjLabelFont, New RectangleF(lobjArea.Left, lsngY - lsngLabelHeight, lobjArea.Width, lsngLabelHeight), StringAlignment.Near))
+        Next
+        For lintField As Integer = 1 To mobjFields.Count
+            lsngY = lsngTop + csngRow * lintField
+            lobjGraphics.DrawLine(Pens.Black, lsngLabelRight + 8, lsngY, lobjArea.Right, lsngY)
+        Next
+        lsngY += csngRow
+
+        ' The notes fill the rest of the page.
+        DrawText(lobjGraphics, "Notes:", mobjLabelFont, New RectangleF(lobjArea.Left, lsngY - lsngLabelHeight, lobjArea.Width, lsngLabelHeight), StringAlignment.Near)
+        lsngY += 8
+        lobjGraphics.DrawRectangle(Pens.Black, lobjArea.Left, lsngY, lobjArea.Width, lobjArea.Bottom - lsngY)
+        e.HasMorePages = False
+    End Sub
+
+    ''' <summary>
+    ''' Draws the text as its filled outline, which every printer and preview places like the lines
+    ''' (Mono puts text drawn with DrawString elsewhere on paper than in its preview), and returns
+    ''' where the text ends on the right.
+    ''' </summary>
+    Private Shared Function DrawText(ByVal vobjGraphics As Graphics, ByVal vstrText As String, ByVal vobjFont As Font, ByVal vobjBounds As RectangleF, ByVal vintAlignment As StringAlignment) As Single
+        Using lobjPath As New Drawing2D.GraphicsPath, lobjFormat As New StringFormat
+            lobjFormat.Alignment = vintAlignment
+            ' The font's size in hundredths of an inch.
+            lobjPath.AddString(vstrText, vobjFont.FontFamily, CInt(vobjFont.Style), vobjFont.SizeInPoints * 100 / 72, vobjBounds, lobjFormat)
+            vobjGraphics.FillPath(Brushes.Black, lobjPath)
+            Return lobjPath.GetBounds().Right
+        End Using
+    End Function
+End Class
