@@ -2,6 +2,7 @@
 # Builds and tests the programs, or starts one of them.
 #   ./run.sh test      build everything and run all tests (under Xvfb)
 #   ./run.sh journal   build and start the journal program from out/bin (and the licence stand-in)
+#   ./run.sh album     build and start the album program (DeerDiary.exe) the same way
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
@@ -9,22 +10,25 @@ export MONO_IOMAP=all
 # Beside each App_Main.exe: the user32 stand-in, and a Mono launcher named App_Main (a link to, or
 # a copy of, Mono itself). Mono names another process after its executable file, so started
 # through the launcher the program has the process name it has on Windows, which the check for a
-# copy already running (StartModule.IsApplicationOpen) looks for.
+# copy already running (StartModule.IsApplicationOpen) looks for. The album's DeerDiary.exe gets
+# its own launcher, DeerDiary, in out/bin.
 build() {
     dotnet build tests/Tests.vbproj -nologo -v quiet
+    dotnet build src/DeerDiary.vbproj -nologo -v quiet
     local mono_binary
     mono_binary=$(readlink -f "$(command -v mono)")
     for bin in out/bin out/test/bin; do
         gcc -shared -fPIC -O2 -o $bin/libuser32.so stubs/user32/user32.c -lX11
         [ -x $bin/App_Main ] || ln "$mono_binary" $bin/App_Main 2>/dev/null || cp "$mono_binary" $bin/App_Main
     done
+    [ -x out/bin/DeerDiary ] || ln "$mono_binary" out/bin/DeerDiary 2>/dev/null || cp "$mono_binary" out/bin/DeerDiary
 }
 
 # The program's data folder is out/: a fresh install gets the base database there (or in the
 # folder the settings name, once Options has moved it).
 layout() {
     local folder
-    folder=$(sed -n 's/^DATABASE_PATH=//p' out/App_Main.exe.ini 2>/dev/null | tr -d '\r')
+    folder=$(sed -n 's/^DATABASE_PATH=//p' out/App_Main.exe.ini 2>/dev/null | tr -d '\r' || true)
     folder=${folder:-out}
     [ -f "$folder/BUCKSPY.db" ] || sqlite3 "$folder/BUCKSPY.db" < db/base.sql
 }
@@ -79,8 +83,16 @@ case "${1:-}" in
         cd out/bin
         screen ./App_Main App_Main.exe
         ;;
+    album)
+        build
+        layout
+        licence
+        printer
+        cd out/bin
+        screen ./DeerDiary DeerDiary.exe
+        ;;
     *)
-        echo "usage: $0 test | journal" >&2
+        echo "usage: $0 test | journal | album" >&2
         exit 2
         ;;
 esac

@@ -205,7 +205,7 @@ Public Class mdpMainDD
                                 objImage = objImage.GetThumbnailImage(objPictureBox.Width, objPictureBox.Height, Nothing, Nothing)
                             ElseIf Not (vstrFilename Is Nothing) Then
                                 Dim oAssem As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
-                                Dim stm As System.IO.Stream = oAssem.GetManifestResourceStream("BS_CO_Standard.NoImageAvailable.bmp")
+                                Dim stm As System.IO.Stream = oAssem.GetManifestResourceStream("App_Main.NoImageAvailable.bmp")
                                 Dim objNoImage As Bitmap
                                 ' If the resource is not found, objNoImage stays Nothing and the
                                 ' box ends up empty.
@@ -704,6 +704,7 @@ Public Class mdpMainDD
 
                 AddHandler objPictureBoxes(i).ImageClick, AddressOf mobjPictureBox_OnImageClick
                 AddHandler objPictureBoxes(i).ImageDisplayProperties, AddressOf mobjPictureBox_ImageDisplayProperties
+                AddHandler objPictureBoxes(i).DoubleClick, AddressOf mobjPictureBox_OnDoubleClick
 
                 ' Display
                 Me.Controls.Add(objPictureBoxes(i))
@@ -741,7 +742,8 @@ Public Class mdpMainDD
         If vbolRefresh Then
             Me.mbolReverseOrderBy = False
             bolQueryForward = True
-            If Me.mobjPictureBox_First.Values.Count > 1 Then
+            ' The first spread (a new search or load resets to it) starts at the first image.
+            If Me.mintPage_No > 0 AndAlso Me.mobjPictureBox_First.Values.Count > 1 Then
                 intFirst_ImageID = CType(Me.mobjPictureBox_First.Values(0), Integer)
                 intFirst_EntryID = CType(Me.mobjPictureBox_First.Values(1), Integer)
             End If
@@ -1068,25 +1070,25 @@ Public Class mdpMainDD
             '-----------------------------------------------------
             ' Set Default Directory
             '-----------------------------------------------------
-            [Global].mobjApp.DirStartup = System.Windows.Forms.Application.StartupPath.Substring(0, System.Windows.Forms.Application.StartupPath.LastIndexOf("\"))
-            ' DirLocal defaults to this fixed folder and is replaced only when RenroVex.DB is not
-            ' there.
+            [Global].mobjApp.DirStartup = System.Windows.Forms.Application.StartupPath.Substring(0, System.Windows.Forms.Application.StartupPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
+            ' DirLocal defaults to this fixed folder and is replaced only when the database
+            ' (BUCKSPY.db, which SetupDBConnection opens in DirLocal) is not there.
             [Global].mobjApp.DirLocal = "C:\RenroVex"
 
             '------------------------------------------------------------------------------------------
             ' SET LOCAL DIRECTORY
             '------------------------------------------------------------------------------------------
-            If System.IO.File.Exists([Global].mobjApp.DirLocal & "\" & "RenroVex.DB") Then
+            If System.IO.File.Exists([Global].mobjApp.DirLocal & "\" & "BUCKSPY.db") Then
                 ' Do Nothing
             Else
-                ' Common app data is checked first and the startup folder second, so the startup
-                ' folder wins when both hold the file. In either case DirLocal is set to the
-                ' parent of the folder holding the file.
-                If System.IO.File.Exists(System.Windows.Forms.Application.CommonAppDataPath & "\" & "RenroVex.DB") Then
-                    [Global].mobjApp.DirLocal = System.Windows.Forms.Application.CommonAppDataPath.Substring(0, System.Windows.Forms.Application.CommonAppDataPath.LastIndexOf("\"))
+                ' The parent of common app data is checked first and the parent of the startup
+                ' folder second, so the latter wins when both hold the database. DirLocal is set
+                ' to the folder holding it, where SetupDBConnection opens it.
+                If System.IO.File.Exists(System.Windows.Forms.Application.CommonAppDataPath & "\..\" & "BUCKSPY.db") Then
+                    [Global].mobjApp.DirLocal = System.Windows.Forms.Application.CommonAppDataPath.Substring(0, System.Windows.Forms.Application.CommonAppDataPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
                 End If
-                If System.IO.File.Exists(System.Windows.Forms.Application.StartupPath & "\" & "RenroVex.DB") Then
-                    [Global].mobjApp.DirLocal = System.Windows.Forms.Application.StartupPath.Substring(0, System.Windows.Forms.Application.StartupPath.LastIndexOf("\"))
+                If System.IO.File.Exists(System.Windows.Forms.Application.StartupPath & "\..\" & "BUCKSPY.db") Then
+                    [Global].mobjApp.DirLocal = System.Windows.Forms.Application.StartupPath.Substring(0, System.Windows.Forms.Application.StartupPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
                 End If
             End If
 
@@ -1121,10 +1123,10 @@ Public Class mdpMainDD
                 '-----------------------------------------------------
                 StartModule.SetupGlobalAppValues()
 
-                ' Disable Menu's
-                Call Me.DisableMenuItems()
-
                 Call StartModule.Execute_UpdateDatabase()
+
+                ' Disable Menu's (after the update, which creates APP_JOURNAL)
+                Call Me.DisableMenuItems()
 
                 '-----------------------------------------------------
                 ' Delete Appentry records if there are record with

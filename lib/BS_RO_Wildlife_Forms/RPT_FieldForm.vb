@@ -62,7 +62,7 @@ Public MustInherit Class RPT_FieldForm
     ''' (Mono puts text drawn with DrawString elsewhere on paper than in its preview), and returns
     ''' where the text ends on the right.
     ''' </summary>
-    Private Shared Function DrawText(ByVal vobjGraphics As Graphics, ByVal vstrText As String, ByVal vobjFont As Font, ByVal vobjBounds As RectangleF, ByVal vintAlignment As StringAlignment) As Single
+    Public Shared Function DrawText(ByVal vobjGraphics As Graphics, ByVal vstrText As String, ByVal vobjFont As Font, ByVal vobjBounds As RectangleF, ByVal vintAlignment As StringAlignment) As Single
         Using lobjPath As New Drawing2D.GraphicsPath, lobjFormat As New StringFormat
             lobjFormat.Alignment = vintAlignment
             ' The font's size in hundredths of an inch.
