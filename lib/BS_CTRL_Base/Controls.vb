@@ -78,6 +78,21 @@ Public Class Button
             If TypeOf Image Is Bitmap Then CType(Image, Bitmap).MakeTransparent(vobjValue)
         End Set
     End Property
+
+    ''' <summary>
+    ''' Mono's theme leaves out the text of a button lower than about its font's line height and 9
+    ''' pixels (the designers' 21-pixel buttons): the text of such a button is drawn here.
+    ''' </summary>
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaint(e)
+        If Image IsNot Nothing OrElse Text.Length = 0 OrElse ClientSize.Height >= Font.GetHeight + 9 Then Exit Sub
+        Dim lobjInside As Rectangle = Rectangle.Inflate(ClientRectangle, -2, -2)
+        Using lobjBrush As New SolidBrush(BackColor)
+            e.Graphics.FillRectangle(lobjBrush, lobjInside)
+        End Using
+        System.Windows.Forms.TextRenderer.DrawText(e.Graphics, Text, Font, lobjInside, If(Enabled, ForeColor, SystemColors.GrayText), _
+            System.Windows.Forms.TextFormatFlags.HorizontalCenter Or System.Windows.Forms.TextFormatFlags.VerticalCenter Or System.Windows.Forms.TextFormatFlags.SingleLine Or System.Windows.Forms.TextFormatFlags.NoClipping)
+    End Sub
 End Class
 
 ''' <summary>A check box that remembers the value it was given (ValueOriginal).</summary>

@@ -29,6 +29,15 @@ Public Class Form
         Return HasChanged(Me)
     End Function
 
+    ''' <summary>
+    ''' Mono scales a window to its font (AutoScaleBaseSize) before its controls, so that its Resize
+    ''' handlers placed the controls by their unscaled bounds: they run again with all scaled.
+    ''' </summary>
+    Protected Overrides Sub ScaleCore(ByVal dx As Single, ByVal dy As Single)
+        MyBase.ScaleCore(dx, dy)
+        OnResize(EventArgs.Empty)
+    End Sub
+
     Private Function HasChanged(ByVal vobjParent As Control) As Boolean
         For Each lobjControl As Control In vobjParent.Controls
             If TypeOf lobjControl Is TextBox AndAlso CType(lobjControl, TextBox).HasValueChanged() Then Return True

@@ -14,6 +14,8 @@ Public Class dlgAbstractEntry
 
     Public Sub New()
         Const lintAnchorBR As AnchorStyles = AnchorStyles.Bottom Or AnchorStyles.Right
+        ' The size first, as the anchored controls keep their distances to the edges it gives.
+        ClientSize = New Size(760, 492)
         ctlImageViewer.SetBounds(300, 12, 448, 400)
         ctlImageViewer.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
         ctlImageViewer.BorderStyle = BorderStyle.FixedSingle
@@ -35,7 +37,6 @@ Public Class dlgAbstractEntry
         ctlClose.Anchor = lintAnchorBR
         Controls.AddRange(New Control() {ctlImageViewer, ctlImagePrevious, ctlImageIndicator, ctlImageNext, ctlClose})
         CancelButton = ctlClose
-        ClientSize = New Size(760, 492)
         MinimizeBox = False
         ShowInTaskbar = False
         StartPosition = FormStartPosition.CenterParent
