@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Builds and tests the programs, or starts one of them.
 #   ./run.sh test      build everything and run all tests (under Xvfb)
-#   ./run.sh journal   build and start the journal program from out/bin (and the licence stand-in)
+#   ./run.sh journal   build and start the journal program from out/bin (and the licence and FTP
+#                      stand-ins)
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
@@ -29,25 +30,47 @@ layout() {
     [ -f "$folder/BUCKSPY.db" ] || sqlite3 "$folder/BUCKSPY.db" < db/base.sql
 }
 
-# The licence service stand-in (stubs/licence_service.py) on 127.0.0.1:$LICENCE_PORT, started in
-# the background unless it already answers there; the settings file gets its address when it has
-# no LICENCE_SERVICE_URL.
-licence() {
-    local port="${LICENCE_PORT:-8642}" ini=out/App_Main.exe.ini
+# Starts "${@:3}" in the background with its output in out/$2.log, unless 127.0.0.1:$1 already
+# answers, and waits until it does.
+serve() {
+    local port="$1" log="$2"
+    shift 2
     if ! (exec 3<>"/dev/tcp/127.0.0.1/$port") 2>/dev/null; then
-        nohup python3 stubs/licence_service.py "$port" > out/licence_service.log 2>&1 &
+        nohup "$@" > "out/$log.log" 2>&1 &
         for _ in 1 2 3 4 5 6 7 8 9 10; do
             (exec 3<>"/dev/tcp/127.0.0.1/$port") 2>/dev/null && break
             sleep 0.5
         done
     fi
-    if ! grep -qi "^LICENCE_SERVICE_URL=" "$ini" 2>/dev/null; then
-        if grep -qi "^\[appsettings\]" "$ini" 2>/dev/null; then
-            sed -i "/^\[appsettings\]/I a LICENCE_SERVICE_URL=http://127.0.0.1:$port/" "$ini"
-        else
-            printf '[appsettings]\nLICENCE_SERVICE_URL=http://127.0.0.1:%s/\n' "$port" >> "$ini"
-        fi
+}
+
+# Writes KEY=VALUE into the settings file's [appsettings] section when it has no such key.
+setting() {
+    local ini=out/App_Main.exe.ini
+    grep -qi "^$1=" "$ini" 2>/dev/null && return
+    if grep -qi "^\[appsettings\]" "$ini" 2>/dev/null; then
+        sed -i "/^\[appsettings\]/I a $1=$2" "$ini"
+    else
+        printf '[appsettings]\n%s=%s\n' "$1" "$2" >> "$ini"
     fi
+}
+
+# The licence service stand-in (stubs/licence_service.py) on 127.0.0.1:$LICENCE_PORT.
+licence() {
+    local port="${LICENCE_PORT:-8642}"
+    serve "$port" licence_service python3 stubs/licence_service.py "$port"
+    setting LICENCE_SERVICE_URL "http://127.0.0.1:$port/"
+}
+
+# The offsite backup server: Debian's pyftpdlib on 127.0.0.1:$FTP_PORT, writable by the user
+# "backup" (password "backup"), serving the folder out/ftp.
+ftp() {
+    local port="${FTP_PORT:-2121}"
+    mkdir -p out/ftp
+    serve "$port" ftp_server /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p "$port" -w -u backup -P backup -d out/ftp
+    setting BACKUP_FTP_HOST "127.0.0.1:$port"
+    setting BACKUP_FTP_USER backup
+    setting BACKUP_FTP_PASSWORD backup
 }
 
 # Without a screen, the program runs on a virtual one.
@@ -65,6 +88,7 @@ case "${1:-}" in
         build
         layout
         licence
+        ftp
         cd out/bin
         screen ./App_Main App_Main.exe
         ;;

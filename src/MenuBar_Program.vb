@@ -11,6 +11,7 @@ Public Class MenuBar_Program
     Protected WithEvents mctlMenuBarItem_Journal_Admin_Activate As New BS_CTRL_Base.MenuItem
     Protected WithEvents mctlMenuBarItem_Journal_Admin_Backup As New BS_CTRL_Base.MenuItem
     Protected WithEvents mctlMenuBarItem_Journal_Admin_BackupOffsite As New BS_CTRL_Base.MenuItem
+    Protected WithEvents mctlMenuBarItem_Journal_Admin_CleanSystem As New BS_CTRL_Base.MenuItem
     Protected WithEvents mctlMenuBarItem_Journal_Admin_Export As New BS_CTRL_Base.MenuItem
     Protected WithEvents mctlMenuBarItem_Journal_Admin_LoadMaps As New BS_CTRL_Base.MenuItem
     Protected WithEvents mctlMenuBarItem_Journal_Admin_LoadWeather As New BS_CTRL_Base.MenuItem
@@ -34,13 +35,14 @@ Public Class MenuBar_Program
 
         '  Admin Menu
         mctlMenuBarItem_Journal_Admin.MenuItems.AddRange( _
-            New System.Windows.Forms.MenuItem() {mctlMenuBarItem_Journal_Admin_Activate, mctlMenuBarItem_Journal_Admin_Backup, mctlMenuBarItem_Journal_Admin_BackupOffsite, mctlMenuBarItem_Journal_Admin_Export, mctlMenuBarItem_Journal_Admin_LoadMaps, mctlMenuBarItem_Journal_Admin_LoadWeather, mctlMenuBarItem_Journal_Admin_Register})
+            New System.Windows.Forms.MenuItem() {mctlMenuBarItem_Journal_Admin_Activate, mctlMenuBarItem_Journal_Admin_Backup, mctlMenuBarItem_Journal_Admin_BackupOffsite, mctlMenuBarItem_Journal_Admin_CleanSystem, mctlMenuBarItem_Journal_Admin_Export, mctlMenuBarItem_Journal_Admin_LoadMaps, mctlMenuBarItem_Journal_Admin_LoadWeather, mctlMenuBarItem_Journal_Admin_Register})
         mctlMenuBarItem_Journal_Admin.Text = "&Admin"
         mctlMenuBarItem_Journal_Admin_Activate.Text = "&Activate"
         mctlMenuBarItem_Journal_Admin_Activate.Enabled = False
         mctlMenuBarItem_Journal_Admin_Activate.Visible = False
         mctlMenuBarItem_Journal_Admin_Backup.Text = "&Backup"
         mctlMenuBarItem_Journal_Admin_BackupOffsite.Text = "&Backup Offsite"
+        mctlMenuBarItem_Journal_Admin_CleanSystem.Text = "&Clean System"
         mctlMenuBarItem_Journal_Admin_Export.Text = "&Export"
         mctlMenuBarItem_Journal_Admin_LoadMaps.Text = "&Load Maps"
         mctlMenuBarItem_Journal_Admin_LoadMaps.Visible = True
@@ -178,6 +180,21 @@ Public Class MenuBar_Program
             Dim objDlgAdminBackupOffsite As New dlgAdminBackupOffsite()
 
             objDlgAdminBackupOffsite.ShowDialog(Me.mobjParentForm)
+
+        Catch oExcept As Exception
+            mobjApp.HandleError(oExcept, Me.mobjParentForm)
+        Finally
+
+        End Try
+
+    End Sub
+
+    Private Sub mctlMenuBarItem_Journal_Admin_CleanSystem_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As EventArgs) Handles mctlMenuBarItem_Journal_Admin_CleanSystem.Click
+
+        Try
+            Dim objDlgAdminCleanSystem As New dlgAdminCleanSystem()
+
+            objDlgAdminCleanSystem.ShowDialog(Me.mobjParentForm)
 
         Catch oExcept As Exception
             mobjApp.HandleError(oExcept, Me.mobjParentForm)

@@ -25,7 +25,22 @@ Partial Class dlgAdminCleanSystem
         Me.components = New System.ComponentModel.Container
         Me.ctlBTN_Ok = New BS_CTRL_Base.Button(Me.components)
         Me.ctlBTN_Cancel = New BS_CTRL_Base.Button(Me.components)
+        Me.ctlLabel = New BS_CTRL_Base.Label(Me.components)
         Me.SuspendLayout()
+        '
+        'ctlLabel
+        '
+        Me.ctlLabel.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ctlLabel.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ctlLabel.ForeColor = System.Drawing.SystemColors.ActiveCaption
+        Me.ctlLabel.Location = New System.Drawing.Point(8, 8)
+        Me.ctlLabel.Name = "ctlLabel"
+        Me.ctlLabel.Size = New System.Drawing.Size(792, 48)
+        Me.ctlLabel.TabIndex = 84
+        Me.ctlLabel.Text = "This form will delete the temporary images of RenroVex, and its error logs, unfinished export " & _
+            "files and profiles that are older than 15 days.  Click Ok to clean up."
+        Me.ctlLabel.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'ctlBTN_Ok
         '
@@ -60,10 +75,11 @@ Partial Class dlgAdminCleanSystem
         Me.ControlBox = False
         Me.Controls.Add(Me.ctlBTN_Cancel)
         Me.Controls.Add(Me.ctlBTN_Ok)
+        Me.Controls.Add(Me.ctlLabel)
         Me.KeyPreview = True
         Me.Name = "dlgAdminCleanSystem"
         Me.ShowInTaskbar = True
-        Me.Text = "RenroVex Technologies OffSite Backup"
+        Me.Text = "RenroVex Technologies Clean System"
         Me.ResumeLayout(False)
 
     End Sub

@@ -91,7 +91,7 @@ Public Class dlgAdminCleanSystem
             dlgProgress.ctlAuto.Enabled = True
             dlgProgress.Show()
 
-            Dim strMsg As String
+            Dim strMsg As String = "The temporary, error, export and profile files of RenroVex were cleaned up."
 
             Dim vargOptionalArgs() As Object = New Object(5) {}
             Dim vstrFilePath(5) As String
@@ -102,8 +102,8 @@ Public Class dlgAdminCleanSystem
             vstrFilePath(0) = Environment.GetEnvironmentVariable("TEMP")
             vstrFilePath(1) = mobjApp.DirTemp
             vstrFilePath(2) = mobjApp.DirLocal & "\ERRORS"
-            vstrFilePath(3) = mobjApp.DirLocal & "\EXPORT"
-            vstrFilePath(4) = mobjApp.DirLocal & "\PROFILES"
+            vstrFilePath(3) = mobjApp.DirLocal & "\Export"
+            vstrFilePath(4) = mobjApp.DirLocal & "\Profiles"
 
             vstrSearchSpec(0) = "*.jpeg"
             vstrSearchSpec(1) = "*.jpeg"
@@ -162,6 +162,7 @@ Public Class dlgAdminCleanSystem
                 intIndex = intIndex + 1
             Loop
 
+            dlgProgress.Close()
             MsgBox(strMsg, MsgBoxStyle.Information, mobjApp.ApplicationTitle)
 
 
