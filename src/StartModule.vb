@@ -102,9 +102,9 @@ Module StartModule
         marrFileType(1) = "*.jpeg"
         marrDirectory(2) = mobjApp.DirLocal & "\ERRORS"
         marrFileType(2) = "*.txt"
-        marrDirectory(3) = mobjApp.DirLocal & "\EXPORT"
+        marrDirectory(3) = mobjApp.DirLocal & "\Export"
         marrFileType(3) = "*.exp"
-        marrDirectory(4) = mobjApp.DirLocal & "\PROFILES"
+        marrDirectory(4) = mobjApp.DirLocal & "\Profiles"
         marrFileType(4) = "*.config"
         ' TEMP and DirTemp images carry no date, so every matching jpeg there is deleted on each
         ' run.
