@@ -91,6 +91,9 @@ case "${1:-}" in
     test)
         build
         printer
+        # A home of the tests' own: Mono's file dialog keeps its recently used files there.
+        export HOME="$PWD/out/test/home"
+        mkdir -p "$HOME"
         cd out/test/bin
         xvfb-run -a mono xunit.console.exe Tests.dll -parallel none -noshadow
         ;;

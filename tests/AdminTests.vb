@@ -3,7 +3,7 @@ Public Class AdminTests
     Implements IClassFixture(Of LicenceService)
 
     Private ReadOnly mobjLicence As LicenceService
-    Private ReadOnly mstrFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "admin-tests")
+    Private ReadOnly mstrFolder As String = IO.Path.Combine(Install.DirLocal, "admin-tests")
 
     Public Sub New(ByVal vobjLicence As LicenceService)
         mobjLicence = vobjLicence
@@ -144,8 +144,7 @@ Public Class AdminTests
     Private Shared Function Click(ByVal vstrItem As String, Optional ByVal vstrFile As String = Nothing, Optional ByVal vobjAnswer As Action(Of Form) = Nothing) As List(Of String)
         Using lobjDialogs As New Dialogs(Function(f)
                                              If f.GetType.Name = "DialogForm" AndAlso vstrFile IsNot Nothing Then
-                                                 f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = vstrFile
-                                                 f.BeginInvoke(New MethodInvoker(AddressOf f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick))
+                                                 Dialogs.ChooseFile(f, vstrFile)
                                                  Return True
                                              ElseIf TypeOf f Is BS_CTRL_Base.Form AndAlso vobjAnswer IsNot Nothing Then
                                                  f.BeginInvoke(New MethodInvoker(Sub() vobjAnswer(f)))

@@ -121,8 +121,7 @@ Public Class OptionsTests
                                                                                  End Sub))
                                                  Return True
                                              ElseIf f.GetType.Name = "DialogForm" AndAlso vstrFile IsNot Nothing Then
-                                                 f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = vstrFile
-                                                 f.BeginInvoke(New MethodInvoker(Sub() f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()))
+                                                 Dialogs.ChooseFile(f, vstrFile)
                                                  Return True
                                              End If
                                              Return False
