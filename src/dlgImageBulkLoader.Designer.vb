@@ -407,7 +407,7 @@ Partial Class dlgImageBulkLoader
         'ctlClose
         '
         Me.ctlClose.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.ctlClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.ctlClose.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.ctlClose.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.ctlClose.Location = New System.Drawing.Point(464, 196)
         Me.ctlClose.Name = "ctlClose"

@@ -299,8 +299,8 @@ Public Class dlgImageBulkLoader
     Private Sub ctlEnterDone_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlEnterDone.Click
         Try
             ' The "ENTRY" transaction wraps every row InfoSave writes. On failure it is rolled
-            ' back and the image index is not advanced, because the increment comes after the
-            ' commit.
+            ' back, the next save starts a new entry, and the image index is not advanced,
+            ' because the increment comes after the commit.
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionBegin("ENTRY")
             Me.InfoSave(Me)
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionCommit("ENTRY")
@@ -312,6 +312,7 @@ Public Class dlgImageBulkLoader
             DisplayImage(mintIMAGE_INDEX)
         Catch lobjException As System.Exception
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionRollback("ENTRY")
+            mintEntry_ID = -1
             BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, Me)
         Finally
         End Try
@@ -339,6 +340,8 @@ Public Class dlgImageBulkLoader
             mbolAlreadyShowed_Sex = False
 
         Catch lobjException As System.Exception
+            BS_BO_App_Main.Global.mobjConnection.Database.TransactionRollback("ENTRY")
+            mintEntry_ID = -1
             BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, Me)
         Finally
         End Try
@@ -569,6 +572,7 @@ Public Class dlgImageBulkLoader
 
     Public Overrides Sub InfoSave(ByVal vobjSender As Object)
         MyBase.InfoSave(vobjSender)
+        Me.InfoValid(vobjSender)
         Dim lbolIsLogChange As Boolean = False
         Dim lobjTotals As BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER__TOTALS
         Dim lobjEntryDate As Object

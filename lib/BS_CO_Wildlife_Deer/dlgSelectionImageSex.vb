@@ -1,10 +1,16 @@
-''' <summary>Picks a value from pictures; the chosen value is in mobjValue.</summary>
+''' <summary>Picks the sex (group) of the deer seen, as the image loaders list them.</summary>
 Public Class dlgSelectionImageSex
-    Inherits BS_CTRL_Base.FormDialog
+    Inherits dlgSelectionImage
 
-    Public mobjValue As Object
-
-    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-        Throw New NotImplementedException("Load Images from Camera > Deer Observations (the image bulk loader)")
+    Public Sub New()
+        MyBase.New("Select the Sex")
     End Sub
+
+    Protected Overrides Function Choices() As List(Of KeyValuePair(Of String, String))
+        Dim lobjChoices As New List(Of KeyValuePair(Of String, String))
+        For Each lstrSex As String In New String() {"Bucks", "Does", "Fawns", "Quality Bucks", "Unidentifieds"}
+            lobjChoices.Add(New KeyValuePair(Of String, String)(lstrSex, Nothing))
+        Next
+        Return lobjChoices
+    End Function
 End Class
