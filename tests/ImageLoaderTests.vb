@@ -195,4 +195,136 @@ Public Class ImageLoaderTests
             Assert.Equal("North Stand", lfrmNext.ctlPropertyAndLocation.ctlLocation.Text)
         End Using
     End Sub
+    Private Shared Sub ClickLink(ByVal vfrmLoader As Form, ByVal vstrLink As String)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Find(Of LinkLabel)(vfrmLoader, vstrLink), {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub TheFolderIsShownImageByImageAndSetInformationSaysWhatIsMissing()
+        Photos("2021:10:05 07:15:00", "2021:10:05 08:00:00")
+        IO.File.WriteAllText(IO.Path.Combine(mstrFolder, "notes.txt"), "not a photo")
+        Dim lastrFiles() As String = IO.Directory.GetFiles(mstrFolder)
+        Dim lobjSeen As New List(Of String)
+        Dim lobjExpected As New List(Of String)
+        Dim lobjShown As List(Of String) = Loader(Sub(l)
+                                                      Find(Of Button)(l, "ctlSetInformation").PerformClick()
+                                                      l.ctlFolderBrowserDialog.SelectedPath = mstrFolder
+                                                      Find(Of Button)(l, "ctlBtn_DirImages").PerformClick()
+                                                      For Each lstrLink As String In New String() {"", "ctlGotoImageLast", "ctlGotoImagePrevious", "ctlGotoImageFirst", "ctlGotoImageNext"}
+                                                          If lstrLink.Length > 0 Then ClickLink(l, lstrLink)
+                                                          lobjSeen.Add(l.ctlImageIndicator.Text & " " & l.ctlImageDisplay.Image.RawFormat.Equals(Imaging.ImageFormat.Jpeg))
+                                                          lobjExpected.Add("Image " & l.mintIMAGE_INDEX + 1 & " of 3 " & Not lastrFiles(l.mintIMAGE_INDEX).EndsWith(".txt"))
+                                                      Next
+                                                      Find(Of Button)(l, "ctlBtn_SelectJournal").PerformClick()
+                                                      l.ctlPropertyAndLocation.ctlProperty.SelectedIndex = l.ctlPropertyAndLocation.ctlProperty.FindStringExact("Shared Farm")
+                                                      Find(Of Button)(l, "ctlSetInformation").PerformClick()
+                                                      lobjSeen.Add(String.Join(",", l.ctlPropertyAndLocation.ctlLocation.Items.Cast(Of DataRowView).Select(Function(o) o("ItemData"))) & " " & l.ctlImageInfo.Enabled)
+                                                      l.ctlPropertyAndLocation.ctlLocation.SelectedIndex = 1
+                                                      Find(Of Button)(l, "ctlSetInformation").PerformClick()
+                                                      lobjSeen.Add(String.Join(" ", l.ctlImageInfo.Enabled, l.ctlImageDirInfo.Enabled, l.ctlPropertyInfo.Enabled))
+                                                      l.Close()
+                                                  End Sub)
+        lobjExpected.AddRange({",Creek False", "True False False"})
+        Assert.Equal(lobjExpected, lobjSeen)
+        Assert.Equal({"Image 1 of 3", "Image 3 of 3", "Image 2 of 3", "Image 1 of 3", "Image 2 of 3"}, lobjSeen.Take(5).Select(Function(o) o.Substring(0, 12)))
+        Assert.Equal({"dlgImageBulkLoader: Image Quick Loader - Deer Observations", "MessageBoxForm: You must first specify the directory the images are in.", _
+                      "MessageBoxForm: You must first specify the Journal, Property, and Location Information.", "DialogForm: Browse For Folder", "dlgJournalOpen: Open Journal ...", _
+                      "MessageBoxForm: You must first specify the Journal, Property, and Location Information."}, lobjShown)
+        ' Closed from its title bar, the loader opens no journal.
+        Assert.Equal("", Journals())
+    End Sub
+
+    <Fact>
+    Public Sub ASaveIsRefusedWithoutCountSexOrAgeAndForAFawnOlderThanOne()
+        Photos("2021:10:05 07:15:00")
+        Using lfrmLoader As dlgImageBulkLoader = Restored()
+            Dim lobjShown As New List(Of String)
+            For Each lastrEntry As String() In New String()() {New String() {"", "Bucks", "2.5"}, New String() {"2", "", "2.5"}, New String() {"2", "Bucks", ""}, New String() {"2", "Fawns", "1.5"}}
+                Enter(lfrmLoader, lastrEntry(0), lastrEntry(1), lastrEntry(2))
+                lobjShown.AddRange(Click(lfrmLoader, "ctlEnterDone"))
+            Next
+            Assert.Equal({"MessageBoxForm: The total number of deer sighted must be entered.", "MessageBoxForm: The gender of the deer sighted must be entered.", _
+                          "MessageBoxForm: The age of the deer sighted must be entered.", "MessageBoxForm: The age of a fawn can not be more than 1 year."}, lobjShown)
+            Assert.Equal("Image 1 of 1", lfrmLoader.ctlImageIndicator.Text)
+        End Using
+        Assert.Equal(0L, Install.Scalar("SELECT (SELECT COUNT(*) FROM APP_ENTRY_JOURNAL) + (SELECT COUNT(*) FROM APP_ENTRY_JOURNAL_IMAGES) + (SELECT COUNT(*) FROM APP_ENTRY_WILDLIFE_DEER__TOTALS)"))
+    End Sub
+
+    <Fact>
+    Public Sub AFailingSaveRollsItsRowsBackAndTheNextSaveStartsTheEntryAgain()
+        Photos("2021:10:05 07:15:00", "2021:10:05 08:00:00")
+        Const lstrCounts As String = "SELECT (SELECT COUNT(*) FROM APP_ENTRY_JOURNAL) || (SELECT COUNT(*) FROM APP_ENTRY_WILDLIFE_DEER) || (SELECT COUNT(*) FROM APP_ENTRY_JOURNAL_IMAGES) || (SELECT COUNT(*) FROM APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS)"
+        Using lfrmLoader As dlgImageBulkLoader = Restored()
+            Install.Execute("ALTER TABLE APP_ENTRY_WILDLIFE_DEER__TOTALS RENAME TO TOTALS_AWAY")
+            For Each lstrButton As String In New String() {"ctlEnterNew", "ctlEnterDone"}
+                Enter(lfrmLoader, "2", "Does", "2.5")
+                Assert.StartsWith("MessageBoxForm: An error occurred:", Click(lfrmLoader, lstrButton).Single)
+                Assert.Equal("0000", Install.Scalar(lstrCounts))
+            Next
+            Install.Execute("ALTER TABLE TOTALS_AWAY RENAME TO APP_ENTRY_WILDLIFE_DEER__TOTALS")
+            Assert.Empty(Click(lfrmLoader, "ctlEnterNew"))
+            Assert.Equal("Image 1 of 2", lfrmLoader.ctlImageIndicator.Text)
+        End Using
+        Assert.Equal("1111", Install.Scalar(lstrCounts))
+        Assert.Equal(1L, Install.Scalar("SELECT COUNT(*) FROM APP_ENTRY_JOURNAL e JOIN APP_ENTRY_WILDLIFE_DEER d ON d.ENTRY_ID = e.ENTRY_ID JOIN APP_ENTRY_JOURNAL_IMAGES i ON i.ENTRY_ID = e.ENTRY_ID"))
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingATrackingNumberFillsInThatDeersEarlierAgeSexAndAntlerScore()
+        Photos("2021:10:05 07:15:00")
+        Install.Execute("INSERT INTO DIR_TRACKING_NOS (JOURNAL_ID, TRACKINGNO_ID, TRACKING_NO, TYPETRACKINGNO_ID) VALUES (0, 1, 'Buck 7', 2), (1, 1, 'Doe 3', 2), (1, 2, 'Turkey 1', 3), (2, 3, 'Other 1', 2); " & _
+            "INSERT INTO APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS (ENTRY_ID, IMAGE_ID, JOURNAL_ID, GENDER, ESTIMATED_AGE, TRACKINGNO_ID, TRACKINGNO_JOURNAL_ID) VALUES (9, 1, 1, 'B', 3.5, 1, 0); " & _
+            "INSERT INTO APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK (ENTRY_ID, IMAGE_ID, JOURNAL_ID, ANTLER_BC_UNOFFICIAL) VALUES (9, 1, 1, 140)")
+        Using lfrmLoader As dlgImageBulkLoader = Restored()
+            Dim lctlNumber As ComboBox = lfrmLoader.ctlTrackingNo.ctlTrackingNo
+            Assert.Equal(",Buck 7,Doe 3", String.Join(",", lctlNumber.Items.Cast(Of DataRowView).Select(Function(o) o("ItemData"))))
+            lctlNumber.SelectedIndex = lctlNumber.FindStringExact("Buck 7")
+            Assert.Equal({"Bucks", "3.5", "140"}, {lfrmLoader.ctlSex.Text, lfrmLoader.ctlAge.Text, lfrmLoader.ctlAntler_BooneCrokett.Text})
+            lfrmLoader.ctlNumberObserved.Text = "1"
+            Assert.Empty(Click(lfrmLoader, "ctlEnterDone"))
+            Assert.Equal("", lctlNumber.Text)
+        End Using
+        Assert.Equal("B|3.5|1|0|140", Rows("SELECT o.GENDER || '|' || o.ESTIMATED_AGE || '|' || o.TRACKINGNO_ID || '|' || o.TRACKINGNO_JOURNAL_ID || '|' || b.ANTLER_BC_UNOFFICIAL R " & _
+            "FROM APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS o JOIN APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK b ON b.ENTRY_ID = o.ENTRY_ID AND b.IMAGE_ID = o.IMAGE_ID WHERE o.ENTRY_ID = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub APhotoWithoutDateTakenIsDatedByItsDateTimeTagOrElseByItsFile()
+        Dim lastrFiles() As String = Photos(Nothing, Nothing)
+        WriteJpeg(lastrFiles(0), Nothing, "2020:11:20 16:30:00")
+        Dim ldatFile As Date = New IO.FileInfo(lastrFiles(1)).CreationTime
+        Using lfrmLoader As dlgImageBulkLoader = Restored()
+            For lintPhoto As Integer = 1 To 2
+                Enter(lfrmLoader, "1", "Does", "2.5")
+                Assert.Empty(Click(lfrmLoader, "ctlEnterDone"))
+            Next
+        End Using
+        Assert.Equal("2020-11-20|" & New Date(2020, 11, 20, 16, 30, 0).ToShortTimeString & ";" & ldatFile.ToString("yyyy-MM-dd") & "|" & ldatFile.ToShortTimeString, _
+            Rows("SELECT e.ENTRY_DATE || '|' || i.TIME_OF_DAY R FROM APP_ENTRY_JOURNAL e JOIN APP_ENTRY_JOURNAL_IMAGES i ON i.ENTRY_ID = e.ENTRY_ID ORDER BY e.ENTRY_ID"))
+    End Sub
+
+    <Fact>
+    Public Sub ThePictureDialogsSetSexAgeAndAntlerScoreAndClosingOneChangesNothing()
+        Photos("2021:10:05 07:15:00")
+        Dim lobjButtons As New List(Of String)
+        Dim lobjChoose As Func(Of String, Func(Of Form, Boolean)) = Function(vstrValue) Function(f)
+                                                                                            lobjButtons.Add(String.Join(",", f.Controls.OfType(Of Button).Select(Function(o) o.Text)))
+                                                                                            If vstrValue Is Nothing Then Return False
+                                                                                            f.Controls.OfType(Of Button).First(Function(o) o.Text = vstrValue).PerformClick()
+                                                                                            Return True
+                                                                                        End Function
+        Using lfrmLoader As dlgImageBulkLoader = Restored()
+            Click(lfrmLoader, "ctlBtnImagesSex", lobjChoose("Does"))
+            Click(lfrmLoader, "ctlBtnImagesAge", lobjChoose("2.5"))
+            lfrmLoader.ctlAntler_BooneCrokett.Text = "90"
+            Click(lfrmLoader, "ctlBtnImagesAntlerScore", lobjChoose(Nothing))
+            Assert.Equal({"Does", "2.5", "90", "False"}, {lfrmLoader.ctlSex.Text, lfrmLoader.ctlAge.Text, lfrmLoader.ctlAntler_BooneCrokett.Text, lfrmLoader.ctlSaveImage.Checked.ToString})
+            lfrmLoader.ctlSex.SelectedIndex = lfrmLoader.ctlSex.FindStringExact("Bucks")
+            Click(lfrmLoader, "ctlBtnImagesAge", lobjChoose(Nothing))
+            Click(lfrmLoader, "ctlBtnImagesAntlerScore", lobjChoose("150"))
+            Assert.Equal({"Bucks", "2.5", "150"}, {lfrmLoader.ctlSex.Text, lfrmLoader.ctlAge.Text, lfrmLoader.ctlAntler_BooneCrokett.Text})
+        End Using
+        Dim lstrScores As String = String.Join(",", Enumerable.Range(6, 15).Select(Function(o) o * 10))
+        Assert.Equal({"Bucks,Does,Fawns,Quality Bucks,Unidentifieds,&Cancel", "1.5,2.5,3.5,4.5,5.5,&Cancel", lstrScores & ",&Cancel", "0.5,1.5,2.5,3.5,4.5,5.5,&Cancel", lstrScores & ",&Cancel"}, lobjButtons)
+    End Sub
 End Class

@@ -104,7 +104,7 @@ Public Class PropertyAndLocation
 
     Private Sub Location_Chosen()
         Dim lobjKey As Object = ctlLocation.SelectedValue
-        mobjLOCATION_ID = If(lobjKey Is Nothing OrElse IsDBNull(lobjKey), Nothing, CInt(lobjKey))
+        mobjLOCATION_ID = If(lobjKey Is Nothing OrElse IsDBNull(lobjKey), Nothing, CObj(CInt(lobjKey)))
     End Sub
 
     Private Sub ctlProperty_SelectedIndexChanged(ByVal vobjSender As Object, ByVal vobjEventArgs As EventArgs) Handles ctlProperty.SelectedIndexChanged
