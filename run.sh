@@ -24,7 +24,7 @@ build() {
 # folder the settings name, once Options has moved it).
 layout() {
     local folder
-    folder=$(sed -n 's/^DATABASE_PATH=//p' out/App_Main.exe.ini 2>/dev/null | tr -d '\r')
+    folder=$(sed -n 's/^DATABASE_PATH=//p' out/App_Main.exe.ini 2>/dev/null | tr -d '\r' || true)
     folder=${folder:-out}
     [ -f "$folder/BUCKSPY.db" ] || sqlite3 "$folder/BUCKSPY.db" < db/base.sql
 }

@@ -297,9 +297,10 @@ Public Class dlgImageBulkLoader
 #Region "Events - ctlEnter_Done"
 
     Private Sub ctlEnterDone_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlEnterDone.Click
+        Dim lobjEntry() As Object = {mintEntry_ID, mobjEntryDate}
         Try
             ' The "ENTRY" transaction wraps every row InfoSave writes. On failure it is rolled
-            ' back, the next save starts a new entry, and the image index is not advanced,
+            ' back, the entry it started is forgotten, and the image index is not advanced,
             ' because the increment comes after the commit.
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionBegin("ENTRY")
             Me.InfoSave(Me)
@@ -312,7 +313,7 @@ Public Class dlgImageBulkLoader
             DisplayImage(mintIMAGE_INDEX)
         Catch lobjException As System.Exception
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionRollback("ENTRY")
-            mintEntry_ID = -1
+            mintEntry_ID = CInt(lobjEntry(0)) : mobjEntryDate = lobjEntry(1)
             BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, Me)
         Finally
         End Try
@@ -326,6 +327,7 @@ Public Class dlgImageBulkLoader
     ''' writes its own image row under a new key.
     ''' </summary>
     Public Sub ctlEnterNew_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlEnterNew.Click
+        Dim lobjEntry() As Object = {mintEntry_ID, mobjEntryDate}
         Try
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionBegin("ENTRY")
             Me.InfoSave(Me)
@@ -341,7 +343,7 @@ Public Class dlgImageBulkLoader
 
         Catch lobjException As System.Exception
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionRollback("ENTRY")
-            mintEntry_ID = -1
+            mintEntry_ID = CInt(lobjEntry(0)) : mobjEntryDate = lobjEntry(1)
             BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, Me)
         Finally
         End Try

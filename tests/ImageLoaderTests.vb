@@ -251,22 +251,23 @@ Public Class ImageLoaderTests
     End Sub
 
     <Fact>
-    Public Sub AFailingSaveRollsItsRowsBackAndTheNextSaveStartsTheEntryAgain()
+    Public Sub AFailedSaveRollsItsRowsBackAndLeavesTheEntryAsItWas()
         Photos("2021:10:05 07:15:00", "2021:10:05 08:00:00")
         Const lstrCounts As String = "SELECT (SELECT COUNT(*) FROM APP_ENTRY_JOURNAL) || (SELECT COUNT(*) FROM APP_ENTRY_WILDLIFE_DEER) || (SELECT COUNT(*) FROM APP_ENTRY_JOURNAL_IMAGES) || (SELECT COUNT(*) FROM APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS)"
+        Dim lobjSeen As New List(Of String)
         Using lfrmLoader As dlgImageBulkLoader = Restored()
-            Install.Execute("ALTER TABLE APP_ENTRY_WILDLIFE_DEER__TOTALS RENAME TO TOTALS_AWAY")
-            For Each lstrButton As String In New String() {"ctlEnterNew", "ctlEnterDone"}
-                Enter(lfrmLoader, "2", "Does", "2.5")
-                Assert.StartsWith("MessageBoxForm: An error occurred:", Click(lfrmLoader, lstrButton).Single)
-                Assert.Equal("0000", Install.Scalar(lstrCounts))
+            ' A save that fails after its entry row was written, then a refused one and a failing
+            ' one of a photo of the same day: each leaves the rows and the entry it found.
+            For Each lstrStep As String In New String() {"away|ctlEnterNew|2", "back|ctlEnterNew|2", "|ctlEnterDone|", "away|ctlEnterDone|3", "back|ctlEnterDone|3"}
+                Dim lastrStep() As String = lstrStep.Split("|"c)
+                If lastrStep(0) = "away" Then Install.Execute("ALTER TABLE APP_ENTRY_WILDLIFE_DEER__TOTALS RENAME TO TOTALS_AWAY")
+                If lastrStep(0) = "back" Then Install.Execute("ALTER TABLE TOTALS_AWAY RENAME TO APP_ENTRY_WILDLIFE_DEER__TOTALS")
+                Enter(lfrmLoader, lastrStep(2), "Does", "2.5")
+                lobjSeen.Add(String.Join(" ", Click(lfrmLoader, lastrStep(1)).Select(Function(o) o.Split(ChrW(10))(0))) & "|" & lfrmLoader.ctlImageIndicator.Text & "|" & CStr(Install.Scalar(lstrCounts)))
             Next
-            Install.Execute("ALTER TABLE TOTALS_AWAY RENAME TO APP_ENTRY_WILDLIFE_DEER__TOTALS")
-            Assert.Empty(Click(lfrmLoader, "ctlEnterNew"))
-            Assert.Equal("Image 1 of 2", lfrmLoader.ctlImageIndicator.Text)
         End Using
-        Assert.Equal("1111", Install.Scalar(lstrCounts))
-        Assert.Equal(1L, Install.Scalar("SELECT COUNT(*) FROM APP_ENTRY_JOURNAL e JOIN APP_ENTRY_WILDLIFE_DEER d ON d.ENTRY_ID = e.ENTRY_ID JOIN APP_ENTRY_JOURNAL_IMAGES i ON i.ENTRY_ID = e.ENTRY_ID"))
+        Assert.Equal({"MessageBoxForm: An error occurred:|Image 1 of 2|0000", "|Image 1 of 2|1111", "MessageBoxForm: The total number of deer sighted must be entered.|Image 1 of 2|1111", _
+                      "MessageBoxForm: An error occurred:|Image 1 of 2|1111", "|Image 2 of 2|1122"}, lobjSeen)
     End Sub
 
     <Fact>

@@ -18,6 +18,7 @@ Public Class PropertyAndLocation
     Public Event InfoSave(ByVal vobjSender As Object)
 
     Public Sub New()
+        Size = New Size(320, 48)
         Dim lintTop As Integer = 0
         For Each lobjPair As KeyValuePair(Of String, BS_CTRL_Base.ComboBox) In New KeyValuePair(Of String, BS_CTRL_Base.ComboBox)() { _
             New KeyValuePair(Of String, BS_CTRL_Base.ComboBox)("Property:", ctlProperty), New KeyValuePair(Of String, BS_CTRL_Base.ComboBox)("Location:", ctlLocation)}
@@ -32,7 +33,6 @@ Public Class PropertyAndLocation
             Controls.Add(lobjPair.Value)
             lintTop += 24
         Next
-        Size = New Size(320, 48)
     End Sub
 
     ''' <summary>Lists the journal's properties and locations, choosing those the mobj* fields name.</summary>

@@ -17,6 +17,7 @@ Public Class TrackingNo
     Public Event InfoSave(ByVal vobjSender As Object)
 
     Public Sub New()
+        Size = New Size(312, 28)
         Dim lctlLabel As New BS_CTRL_Base.Label
         lctlLabel.Text = "Tracking Number:"
         lctlLabel.TextAlign = ContentAlignment.MiddleLeft
@@ -26,7 +27,6 @@ Public Class TrackingNo
         ctlTrackingNo.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
         Controls.Add(lctlLabel)
         Controls.Add(ctlTrackingNo)
-        Size = New Size(312, 28)
     End Sub
 
     ''' <summary>Lists the journal's tracking numbers, choosing the one the mobjTrackingNo_* fields name.</summary>

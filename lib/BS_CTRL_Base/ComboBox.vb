@@ -71,6 +71,14 @@ Public Class ComboBox
         End If
     End Sub
 
+    ''' <summary>Draws an item of the list when the list is drawn by the control (DrawMode OwnerDraw*).</summary>
+    Protected Overrides Sub OnDrawItem(ByVal e As System.Windows.Forms.DrawItemEventArgs)
+        e.DrawBackground()
+        If e.Index >= 0 Then System.Windows.Forms.TextRenderer.DrawText(e.Graphics, GetItemText(Items(e.Index)), e.Font, e.Bounds, e.ForeColor, System.Windows.Forms.TextFormatFlags.VerticalCenter)
+        e.DrawFocusRectangle()
+        MyBase.OnDrawItem(e)
+    End Sub
+
     Protected Overrides Sub OnSelectionChangeCommitted(ByVal e As EventArgs)
         MyBase.OnSelectionChangeCommitted(e)
         RaiseEvent InfoSave(Me)

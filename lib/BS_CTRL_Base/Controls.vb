@@ -20,6 +20,29 @@ Public Class LinkLabel
     Public Sub New(ByVal vobjContainer As IContainer)
         vobjContainer.Add(Me)
     End Sub
+
+    ''' <summary>
+    ''' Mono cuts off the first letters of a link label's text drawn anywhere but at its left edge,
+    ''' so a label centred across becomes one as wide as its text, centred where it was.
+    ''' </summary>
+    Public Shadows Property TextAlign() As ContentAlignment
+        Get
+            Return MyBase.TextAlign
+        End Get
+        Set(ByVal vobjValue As ContentAlignment)
+            Dim lobjAlign As ContentAlignment = vobjValue
+            Select Case vobjValue
+                Case ContentAlignment.TopCenter : lobjAlign = ContentAlignment.TopLeft
+                Case ContentAlignment.MiddleCenter : lobjAlign = ContentAlignment.MiddleLeft
+                Case ContentAlignment.BottomCenter : lobjAlign = ContentAlignment.BottomLeft
+            End Select
+            MyBase.TextAlign = lobjAlign
+            If lobjAlign <> vobjValue Then
+                Dim lintWidth As Integer = Math.Min(Width, System.Windows.Forms.TextRenderer.MeasureText(Text, Font, Size.Empty, System.Windows.Forms.TextFormatFlags.NoPadding).Width + 2)
+                SetBounds(Left + (Width - lintWidth) \ 2, Top, lintWidth, Height)
+            End If
+        End Set
+    End Property
 End Class
 
 ''' <summary>A group box; made with a container, it is disposed with it.</summary>
@@ -78,6 +101,18 @@ Public Class Button
             If TypeOf Image Is Bitmap Then CType(Image, Bitmap).MakeTransparent(vobjValue)
         End Set
     End Property
+
+    ''' <summary>
+    ''' Mono draws no text on a button too low for a line of its text inside its 4-pixel margins
+    ''' (a 21-pixel button in the default font), so such a button draws its text itself.
+    ''' </summary>
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaint(e)
+        If Text.Length > 0 AndAlso System.Windows.Forms.TextRenderer.MeasureText(Text, Font).Height > ClientSize.Height - 8 Then
+            System.Windows.Forms.TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText), _
+                System.Windows.Forms.TextFormatFlags.HorizontalCenter Or System.Windows.Forms.TextFormatFlags.VerticalCenter Or System.Windows.Forms.TextFormatFlags.SingleLine)
+        End If
+    End Sub
 End Class
 
 ''' <summary>A check box that remembers the value it was given (ValueOriginal).</summary>
