@@ -300,8 +300,8 @@ Public Class dlgImageBulkLoader
         Dim lobjEntry() As Object = {mintEntry_ID, mobjEntryDate}
         Try
             ' The "ENTRY" transaction wraps every row InfoSave writes. On failure it is rolled
-            ' back, the entry it started is forgotten, and the image index is not advanced,
-            ' because the increment comes after the commit.
+            ' back, the entry the save found stays the current one, and the image index is not
+            ' advanced, because the increment comes after the commit.
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionBegin("ENTRY")
             Me.InfoSave(Me)
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionCommit("ENTRY")
