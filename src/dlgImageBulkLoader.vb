@@ -297,10 +297,11 @@ Public Class dlgImageBulkLoader
 #Region "Events - ctlEnter_Done"
 
     Private Sub ctlEnterDone_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlEnterDone.Click
+        Dim lobjEntry() As Object = {mintEntry_ID, mobjEntryDate}
         Try
             ' The "ENTRY" transaction wraps every row InfoSave writes. On failure it is rolled
-            ' back and the image index is not advanced, because the increment comes after the
-            ' commit.
+            ' back, the entry the save found stays the current one, and the image index is not
+            ' advanced, because the increment comes after the commit.
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionBegin("ENTRY")
             Me.InfoSave(Me)
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionCommit("ENTRY")
@@ -312,6 +313,7 @@ Public Class dlgImageBulkLoader
             DisplayImage(mintIMAGE_INDEX)
         Catch lobjException As System.Exception
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionRollback("ENTRY")
+            mintEntry_ID = CInt(lobjEntry(0)) : mobjEntryDate = lobjEntry(1)
             BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, Me)
         Finally
         End Try
@@ -325,6 +327,7 @@ Public Class dlgImageBulkLoader
     ''' writes its own image row under a new key.
     ''' </summary>
     Public Sub ctlEnterNew_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlEnterNew.Click
+        Dim lobjEntry() As Object = {mintEntry_ID, mobjEntryDate}
         Try
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionBegin("ENTRY")
             Me.InfoSave(Me)
@@ -339,6 +342,8 @@ Public Class dlgImageBulkLoader
             mbolAlreadyShowed_Sex = False
 
         Catch lobjException As System.Exception
+            BS_BO_App_Main.Global.mobjConnection.Database.TransactionRollback("ENTRY")
+            mintEntry_ID = CInt(lobjEntry(0)) : mobjEntryDate = lobjEntry(1)
             BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, Me)
         Finally
         End Try
@@ -569,6 +574,7 @@ Public Class dlgImageBulkLoader
 
     Public Overrides Sub InfoSave(ByVal vobjSender As Object)
         MyBase.InfoSave(vobjSender)
+        Me.InfoValid(vobjSender)
         Dim lbolIsLogChange As Boolean = False
         Dim lobjTotals As BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER__TOTALS
         Dim lobjEntryDate As Object
