@@ -119,6 +119,7 @@ Public Class dlgImageBulkLoader_DD
 
     Public Overrides Sub InfoSave(ByVal vobjSender As Object)
         MyBase.InfoSave(vobjSender)
+        Call Me.InfoValid(vobjSender)
 
         Dim tbolVerbose As Boolean = False
 
@@ -614,6 +615,7 @@ Public Class dlgImageBulkLoader_DD
             Me.mbolAlreadyShowed_Sex = False
 
         Catch ex As Exception
+            Call mobjConnection.Database.TransactionRollback("ENTRY")
             Call mobjApp.HandleError(ex, Me)
         Finally
         End Try

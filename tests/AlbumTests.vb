@@ -156,6 +156,57 @@ Public Class AlbumTests
     End Sub
 
     <Fact>
+    Public Sub LoadImagesSavesThePhotosOfTwoDatesUnderJournal1AndTheAlbumShowsThem()
+        Dim lstrFolder As String = IO.Path.Combine(Install.DirLocal, "Camera")
+        If IO.Directory.Exists(lstrFolder) Then IO.Directory.Delete(lstrFolder, True)
+        IO.Directory.CreateDirectory(lstrFolder)
+        ' The loader takes the photos in the order the folder lists them: the i-th gets the i-th date.
+        For Each lstrName As String In New String() {"A.JPG", "B.JPG", "C.JPG"}
+            IO.File.WriteAllBytes(IO.Path.Combine(lstrFolder, lstrName), New Byte() {})
+        Next
+        Dim lastrFiles() As String = IO.Directory.GetFiles(lstrFolder)
+        For lintPhoto As Integer = 0 To 2
+            ImageLoaderTests.WriteJpeg(lastrFiles(lintPhoto), {"2021:10:05 07:15:00", "2021:10:05 18:40:00", "2021:10:06 06:05:00"}(lintPhoto))
+            lastrFiles(lintPhoto) = IO.Path.GetFileName(lastrFiles(lintPhoto))
+        Next
+        Start()
+        Dim lobjShown As List(Of String)
+        Using lobjDialogs As New Dialogs(Function(f)
+                                             If f.Text = "Browse For Folder" Then
+                                                 f.DialogResult = DialogResult.OK
+                                             ElseIf TypeOf f Is dlgImageBulkLoader_DD Then
+                                                 Dim lfrmLoader As dlgImageBulkLoader_DD = CType(f, dlgImageBulkLoader_DD)
+                                                 f.BeginInvoke(New MethodInvoker(Sub()
+                                                                                     lfrmLoader.ctlFolderBrowserDialog.SelectedPath = lstrFolder
+                                                                                     For Each lstrButton As String In New String() {"ctlBtn_DirImages", "ctlSetInformation"}
+                                                                                         CType(lfrmLoader.Controls.Find(lstrButton, True)(0), Button).PerformClick()
+                                                                                     Next
+                                                                                     For Each lstrEntry As String In New String() {"|Bucks|2.5|120", "2|Bucks|2.5|120", "3|Does|3.5|", "1|Quality Bucks|4.5|150"}
+                                                                                         Dim lastrEntry() As String = lstrEntry.Split("|"c)
+                                                                                         lfrmLoader.ctlNumberObserved.Text = lastrEntry(0)
+                                                                                         lfrmLoader.ctlSex.SelectedIndex = lfrmLoader.ctlSex.FindStringExact(lastrEntry(1))
+                                                                                         lfrmLoader.ctlAge.Text = lastrEntry(2)
+                                                                                         lfrmLoader.ctlAntler_BooneCrokett.Text = lastrEntry(3)
+                                                                                         lfrmLoader.ctlEnterDone.PerformClick()
+                                                                                     Next
+                                                                                     lfrmLoader.ctlClose.PerformClick()
+                                                                                 End Sub))
+                                             Else
+                                                 Return False
+                                             End If
+                                             Return True
+                                         End Function)
+            mfrmAlbum.ctlBTN_LoadImages.PerformClick()
+            lobjShown = lobjDialogs.Shown
+        End Using
+        Assert.Equal({"dlgImageBulkLoader_DD: Image Quick Loader - Deer Observations", "DialogForm: Browse For Folder", "MessageBoxForm: The total number of deer sighted must be entered."}, lobjShown)
+        Assert.Equal(String.Join(",", lastrFiles), Shown())
+        Assert.Equal("1|2021-10-05|" & lastrFiles(0) & "|B;1|2021-10-05|" & lastrFiles(1) & "|D;2|2021-10-06|" & lastrFiles(2) & "|B", Install.Scalar( _
+            "SELECT GROUP_CONCAT(e.ENTRY_ID || '|' || e.ENTRY_DATE || '|' || i.ORIG_FILENAME || '|' || o.GENDER, ';') FROM APP_ENTRY_JOURNAL e JOIN APP_ENTRY_JOURNAL_IMAGES i USING (JOURNAL_ID, ENTRY_ID) " & _
+            "JOIN APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS o USING (JOURNAL_ID, ENTRY_ID, IMAGE_ID) WHERE e.JOURNAL_ID = 1"))
+    End Sub
+
+    <Fact>
     Public Sub SearchForBucksNarrowsTheAlbumAndCancelKeepsIt()
         AlbumSearchTests.Entry(1, 1, "2024-10-01", "B,2.5,120", "D,1.5", "B,3.5,150")
         Start()

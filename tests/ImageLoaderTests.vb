@@ -21,7 +21,7 @@ Public Class ImageLoaderTests
     ''' A JPEG whose APP1 Exif segment holds DateTimeOriginal (0x9003, in the Exif IFD) and DateTime
     ''' (0x132, in IFD0) when given ("yyyy:MM:dd HH:mm:ss").
     ''' </summary>
-    Private Shared Sub WriteJpeg(ByVal vstrFile As String, ByVal vstrDTOrig As String, Optional ByVal vstrDateTime As String = Nothing)
+    Friend Shared Sub WriteJpeg(ByVal vstrFile As String, ByVal vstrDTOrig As String, Optional ByVal vstrDateTime As String = Nothing)
         Dim lobjJpeg As New IO.MemoryStream
         Using lobjBitmap As New Bitmap(64, 48)
             Using lobjGraphics As Graphics = Graphics.FromImage(lobjBitmap)
