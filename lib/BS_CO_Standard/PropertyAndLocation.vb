@@ -38,12 +38,8 @@ Public Class PropertyAndLocation
     ''' <summary>Lists the journal's properties and locations, choosing those the mobj* fields name.</summary>
     Public Sub InfoRefresh(ByVal vobjSender As Object)
         Dim lobjProperties As New TBL_DIR_PROPERTY
-        lobjProperties.Populate(mobjJOURNAL_ID, Nothing)
+        lobjProperties.PopulateWithShared(mobjJOURNAL_ID)
         Dim ltblProperties As DataTable = lobjProperties.DataSet.DIR_PROPERTY
-        If CInt(mobjJOURNAL_ID) <> 0 Then
-            lobjProperties.Populate(0, Nothing)
-            ltblProperties.Merge(lobjProperties.DataSet.DIR_PROPERTY)
-        End If
         ltblProperties.Columns.Add("PROPERTY_KEY", GetType(String), "Convert(JOURNAL_ID, 'System.String') + ':' + Convert(PROPERTY_ID, 'System.String')")
         ltblProperties.DefaultView.Sort = "PROPERTY_NAME"
         Fill(ctlProperty, ltblProperties.DefaultView, "PROPERTY_KEY", "PROPERTY_NAME", mobjPROPERTY_JOURNAL_ID & ":" & mobjPROPERTY_ID)
@@ -89,12 +85,8 @@ Public Class PropertyAndLocation
             mobjPROPERTY_JOURNAL_ID = CInt(CStr(lobjKey).Split(":"c)(0))
             mobjPROPERTY_ID = CInt(CStr(lobjKey).Split(":"c)(1))
             Dim lobjLocations As New TBL_DIR_LOCATION
-            lobjLocations.Populate(mobjJOURNAL_ID, Nothing)
+            lobjLocations.PopulateWithShared(mobjJOURNAL_ID)
             ltblLocations = lobjLocations.DataSet.DIR_LOCATION
-            If CInt(mobjJOURNAL_ID) <> 0 Then
-                lobjLocations.Populate(0, Nothing)
-                ltblLocations.Merge(lobjLocations.DataSet.DIR_LOCATION)
-            End If
             ltblLocations.DefaultView.RowFilter = "PROPERTY_ID = " & mobjPROPERTY_ID & " AND PROPERTY_JOURNAL_ID = " & mobjPROPERTY_JOURNAL_ID
         End If
         ltblLocations.DefaultView.Sort = "LOCATION_NAME"

@@ -24,12 +24,8 @@ Public Class mdcDirLocation
     ''' <summary>The properties to choose from are those of the journal and of journal 0.</summary>
     Public Overrides Sub InfoRefresh(ByVal vobjSender As Object)
         Dim lobjProperties As New TBL_DIR_PROPERTY
-        lobjProperties.Populate(Journal_ID(), Nothing)
+        lobjProperties.PopulateWithShared(Journal_ID())
         Dim ltblProperties As DataTable = lobjProperties.DataSet.DIR_PROPERTY
-        If Journal_ID() <> 0 Then
-            lobjProperties.Populate(0, Nothing)
-            ltblProperties.Merge(lobjProperties.DataSet.DIR_PROPERTY)
-        End If
         AddKey(ltblProperties, "JOURNAL_ID")
         ltblProperties.DefaultView.Sort = "PROPERTY_NAME"
         FillList(mctlProperty, ltblProperties.DefaultView.ToTable, ltblProperties.Columns("PROPERTY_KEY").Ordinal, ltblProperties.Columns("PROPERTY_NAME").Ordinal)

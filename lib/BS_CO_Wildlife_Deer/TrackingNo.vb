@@ -32,12 +32,8 @@ Public Class TrackingNo
     ''' <summary>Lists the journal's tracking numbers, choosing the one the mobjTrackingNo_* fields name.</summary>
     Public Sub InfoRefresh(ByVal vobjSender As Object)
         Dim lobjNumbers As New TBL_DIR_TRACKING_NOS
-        lobjNumbers.Populate(mobjJOURNAL_ID, Nothing)
+        lobjNumbers.PopulateWithShared(mobjJOURNAL_ID)
         Dim ltblNumbers As DataTable = lobjNumbers.DataSet.DIR_TRACKING_NOS
-        If CInt(mobjJOURNAL_ID) <> 0 Then
-            lobjNumbers.Populate(0, Nothing)
-            ltblNumbers.Merge(lobjNumbers.DataSet.DIR_TRACKING_NOS)
-        End If
         ltblNumbers.Columns.Add("TRACKINGNO_KEY", GetType(String), "Convert(JOURNAL_ID, 'System.String') + ':' + Convert(TRACKINGNO_ID, 'System.String')")
         ltblNumbers.DefaultView.RowFilter = "TYPETRACKINGNO_ID = " & CInt(mobjTYPETRACKING_NO)
         ltblNumbers.DefaultView.Sort = "TRACKING_NO"

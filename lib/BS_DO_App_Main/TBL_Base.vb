@@ -41,6 +41,14 @@ Public MustInherit Class TBL_Base(Of TDataSet As {DataSet, New})
         mobjConnection.Database.ExecuteDataset(lobjCommand, mobjDataSet, mstrTableName)
     End Sub
 
+    ''' <summary>Reads the rows of the journal together with those of journal 0, which every journal shares.</summary>
+    Public Sub PopulateWithShared(ByVal vobjJOURNAL_ID As Object)
+        Dim lobjCommand As IDbCommand = mobjConnection.Database.CreateCommand("SELECT * FROM " & mstrTableName & " WHERE JOURNAL_ID IN (0, @W0)")
+        mobjConnection.Database.AddParameter(lobjCommand, "@W0", vobjJOURNAL_ID)
+        mobjDataSet = New TDataSet
+        mobjConnection.Database.ExecuteDataset(lobjCommand, mobjDataSet, mstrTableName)
+    End Sub
+
     ''' <summary>Inserts a row with the values, or updates the row that the key columns find.</summary>
     Protected Sub Save(ByVal vastrColumns() As String, ByVal vastrKeys() As String, ByVal vaobjValues() As Object, ByVal vbolInsert As Boolean)
         Dim lobjDatabase As BS_COMM_CO.Database = mobjConnection.Database
