@@ -50,6 +50,7 @@ Public Class dlgImageBulkLoader
         ' for a folder.
         If IO.Directory.Exists(ctlDir_Images.Text) = True Then
             mastrFileNames = IO.Directory.GetFiles(ctlDir_Images.Text)
+            Array.Sort(mastrFileNames)
             ctlImageDisplay.Text = "No Images to display."
             ctlImageDisplay.Image = Nothing
             ctlImageDisplay.Update_ScrollBars()
@@ -167,9 +168,9 @@ Public Class dlgImageBulkLoader
             ctlDir_Images.Text = ""
             If lobjResults = Windows.Forms.DialogResult.OK Then
                 ctlDir_Images.Text = ctlFolderBrowserDialog.SelectedPath
-                ' Only the top level of the folder is listed, in the order the file system returns
-                ' the files. No sort is applied.
+                ' Only the top level of the folder is listed, sorted by name.
                 mastrFileNames = IO.Directory.GetFiles(ctlFolderBrowserDialog.SelectedPath)
+                Array.Sort(mastrFileNames)
                 Dim lstrPath As String = "appSettings//journal//imageloader//deerobservations"
                 mobjINI.Write(lstrPath, "last image dir selected", ctlDir_Images.Text)
             End If

@@ -69,6 +69,7 @@ Public Class dlgImageBulkLoader_DD
         If System.IO.Directory.Exists(Me.ctlDir_Images.Text) Then
 
             Me.mastrFileNames = System.IO.Directory.GetFiles(Me.ctlDir_Images.Text)
+            Array.Sort(Me.mastrFileNames)
 
             Me.ctlImageDisplay.Text = "No Images to display."
             Me.ctlImageDisplay.Image = Nothing
@@ -488,6 +489,7 @@ Public Class dlgImageBulkLoader_DD
                 ' GetFiles returns every file in the folder, not just images. Files that fail to
                 ' load show the placeholder picture.
                 mastrFileNames = System.IO.Directory.GetFiles(Me.ctlFolderBrowserDialog.SelectedPath)
+                Array.Sort(mastrFileNames)
 
                 Dim tstrINISection As String = "appSettings//journal//imageloader//deerobservations"
                 Call Me.mobjINI.Write(tstrINISection, "last image dir selected", Me.ctlDir_Images.Text)

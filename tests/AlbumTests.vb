@@ -160,11 +160,12 @@ Public Class AlbumTests
         Dim lstrFolder As String = IO.Path.Combine(Install.DirLocal, "Camera")
         If IO.Directory.Exists(lstrFolder) Then IO.Directory.Delete(lstrFolder, True)
         IO.Directory.CreateDirectory(lstrFolder)
-        ' The loader takes the photos in the order the folder lists them: the i-th gets the i-th date.
+        ' The loader takes the photos in name order: the i-th gets the i-th date.
         For Each lstrName As String In New String() {"A.JPG", "B.JPG", "C.JPG"}
             IO.File.WriteAllBytes(IO.Path.Combine(lstrFolder, lstrName), New Byte() {})
         Next
         Dim lastrFiles() As String = IO.Directory.GetFiles(lstrFolder)
+        Array.Sort(lastrFiles)
         For lintPhoto As Integer = 0 To 2
             ImageLoaderTests.WriteJpeg(lastrFiles(lintPhoto), {"2021:10:05 07:15:00", "2021:10:05 18:40:00", "2021:10:06 06:05:00"}(lintPhoto))
             lastrFiles(lintPhoto) = IO.Path.GetFileName(lastrFiles(lintPhoto))
@@ -214,6 +215,19 @@ Public Class AlbumTests
         Assert.Equal("E1I1,E1I3", Shown())
         Search(Nothing)
         Assert.Equal("E1I1,E1I3", Shown())
+    End Sub
+
+    <Fact>
+    Public Sub SearchThatFindsNothingEmptiesTheAlbum()
+        For lintEntry As Integer = 1 To 31
+            AlbumSearchTests.Entry(1, lintEntry, "2024-10-01", "B,2.5,120")
+        Next
+        Start()
+        Search("Buck")
+        Assert.Equal("Page 001 of 003|Page 002 of 003 >", Labels())
+        Search("Doe")
+        Assert.Equal("", Shown())
+        Assert.Equal("Page 001 of 001|", Labels())
     End Sub
 
     ''' <summary>Search for Images, choosing the gender and OK, or Cancel when vstrSex is Nothing.</summary>

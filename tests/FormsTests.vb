@@ -2,6 +2,7 @@
 Public Class FormsTests
     <Fact>
     Public Sub EachFormsItemOpensTheViewerWithItsFormPreviewed()
+        Install.Updated()
         Dim lobjMenu As New MainMenu
         Dim lobjForms As New MenuBar_Forms
         Dim lobjSeen As New List(Of String)
@@ -99,6 +100,36 @@ Public Class FormsTests
         Assert.Single(IO.Directory.GetFiles(IO.Path.Combine(Install.DirLocal, "ERRORS")))
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(vfrmOpen As Form) TypeOf vfrmOpen Is BS_COMM_DIALOGS.DlgProgressIndicator)
     End Sub
+
+    ''' <summary>The default report logo that Options stores is drawn in the header of a field form.</summary>
+    <Fact>
+    Public Sub FormsHeaderCarriesTheStoredDefaultReportLogo()
+        Install.Updated()
+        Assert.Equal(0, RedInHeader())
+        Using lobjLogo As New Bitmap(60, 40), lobjGraphics As Graphics = Graphics.FromImage(lobjLogo)
+            lobjGraphics.Clear(Color.Red)
+            Call New dlgOptions().InfoSave_App_DATA_IMAGES(lobjLogo, "DEFAULT_APP_REPORTLOGO")
+        End Using
+        Assert.InRange(RedInHeader(), 200, Integer.MaxValue)
+    End Sub
+
+    ''' <summary>The red pixels above the rule under the Deer Observation form's title (a page pixel is a hundredth of an inch).</summary>
+    Private Shared Function RedInHeader() As Integer
+        Dim lobjForm As New BS_RO_Wildlife_Forms.RPT_WILDLIFE_DEER_OBSERVATION
+        Dim lobjController As New System.Drawing.Printing.PreviewPrintController
+        Dim lintRed As Integer = 0
+        lobjForm.PrintController = lobjController
+        lobjForm.Print()
+        Using lobjPage As New Bitmap(lobjController.GetPreviewPageInfo()(0).Image)
+            For lintY As Integer = 0 To lobjForm.DefaultPageSettings.Margins.Top + 30
+                For lintX As Integer = 0 To lobjPage.Width - 1
+                    Dim lobjPixel As Color = lobjPage.GetPixel(lintX, lintY)
+                    If lobjPixel.R > 200 AndAlso lobjPixel.G < 80 AndAlso lobjPixel.B < 80 Then lintRed += 1
+                Next
+            Next
+        End Using
+        Return lintRed
+    End Function
 
     ''' <summary>Waits until the viewer's preview has been drawn, which tells the page.</summary>
     Private Shared Sub Previewed(ByVal vfrmViewer As BS_CO_Standard.dlgReportViewer)

@@ -64,14 +64,15 @@ Public Class ImageLoaderTests
     End Sub
 
     ''' <summary>
-    ''' Photos in the camera folder: the loader takes the files in the order the folder lists them,
-    ''' so the i-th file listed gets the i-th date taken. Returns the files in that order.
+    ''' Photos in the camera folder: the loader takes the files in name order, so the i-th file
+    ''' gets the i-th date taken. Returns the files in that order.
     ''' </summary>
     Private Function Photos(ByVal ParamArray vastrDates() As String) As String()
         For lintIndex As Integer = 1 To vastrDates.Length
             IO.File.WriteAllBytes(IO.Path.Combine(mstrFolder, "IMG_000" & lintIndex & ".JPG"), New Byte() {})
         Next
         Dim lastrFiles() As String = IO.Directory.GetFiles(mstrFolder)
+        Array.Sort(lastrFiles)
         For lintIndex As Integer = 0 To vastrDates.Length - 1
             WriteJpeg(lastrFiles(lintIndex), vastrDates(lintIndex))
         Next
@@ -204,6 +205,7 @@ Public Class ImageLoaderTests
         Photos("2021:10:05 07:15:00", "2021:10:05 08:00:00")
         IO.File.WriteAllText(IO.Path.Combine(mstrFolder, "notes.txt"), "not a photo")
         Dim lastrFiles() As String = IO.Directory.GetFiles(mstrFolder)
+        Array.Sort(lastrFiles)
         Dim lobjSeen As New List(Of String)
         Dim lobjExpected As New List(Of String)
         Dim lobjShown As List(Of String) = Loader(Sub(l)

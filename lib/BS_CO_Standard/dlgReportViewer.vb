@@ -47,7 +47,7 @@ Public Class dlgReportViewer
         ClientSize = New Size(720, 880)
         MinimizeBox = False
         ShowInTaskbar = False
-        StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
     End Sub
 
     Public Property Report() As Object

@@ -57,7 +57,7 @@ Public Class ComboBox
     End Function
 
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        If Not IsAllowed(e.KeyChar, Text, AllowAlpha, AllowNumeric, AllowDecimal, AllowSpace, AllowNegative) Then e.Handled = True
+        If Not IsAllowed(e.KeyChar, Text.Remove(SelectionStart, SelectionLength), AllowAlpha, AllowNumeric, AllowDecimal, AllowSpace, AllowNegative) Then e.Handled = True
         MyBase.OnKeyPress(e)
         If AutoComplete AndAlso Not e.Handled AndAlso Not Char.IsControl(e.KeyChar) Then
             Dim lstrTyped As String = Text.Substring(0, SelectionStart) & e.KeyChar

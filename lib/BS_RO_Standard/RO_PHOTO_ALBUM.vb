@@ -48,6 +48,7 @@ Public Class RO_PHOTO_ALBUM
             Dim lsngWidth As Single = CSng(lobjArea.Width / cintColumns)
             Dim lsngHeight As Single = CSng((lobjArea.Height - lsngTitle) / cintRows)
 
+            BS_RO_Wildlife_Forms.RPT_FieldForm.DrawLogo(e.Graphics, New RectangleF(lobjArea.Left, lobjArea.Top, lobjArea.Width, lsngTitle - 12))
             BS_RO_Wildlife_Forms.RPT_FieldForm.DrawText(e.Graphics, DocumentName, mobjTitleFont, New RectangleF(lobjArea.Left, lobjArea.Top, lobjArea.Width, lsngTitle), StringAlignment.Center)
             For lintCell As Integer = 0 To cintColumns * cintRows - 1
                 If mintNext >= mobjImages.Rows.Count Then Exit For

@@ -33,7 +33,8 @@ Public MustInherit Class RPT_FieldForm
 
         lobjGraphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
-        ' The title, centred, over a rule across the page.
+        ' The default report logo at the left of the title, which is centred over a rule across the page.
+        DrawLogo(lobjGraphics, New RectangleF(lobjArea.Left, lsngY, lobjArea.Width, TitleFont.GetHeight(100)))
         DrawText(lobjGraphics, mstrTitle, TitleFont, New RectangleF(lobjArea.Left, lsngY, lobjArea.Width, TitleFont.GetHeight(100)), StringAlignment.Center)
         lsngY += TitleFont.GetHeight(100) + 8
         lobjGraphics.DrawLine(Pens.Black, lobjArea.Left, lsngY, lobjArea.Right, lsngY)
@@ -55,6 +56,22 @@ Public MustInherit Class RPT_FieldForm
         lsngY += 8
         lobjGraphics.DrawRectangle(Pens.Black, lobjArea.Left, lsngY, lobjArea.Width, lobjArea.Bottom - lsngY)
         e.HasMorePages = False
+    End Sub
+
+    ''' <summary>
+    ''' Draws the default report logo that Options stores (APP_DATA_IMAGES, DEFAULT_APP_REPORTLOGO)
+    ''' at the left of the bounds, fitted to them; draws nothing when none is stored.
+    ''' </summary>
+    Public Shared Sub DrawLogo(ByVal vobjGraphics As Graphics, ByVal vobjBounds As RectangleF)
+        Dim lobjLogo As New BS_DO_App_Main.TBL_APP_DATA_IMAGES
+        lobjLogo.Populate("DEFAULT_APP_REPORTLOGO")
+        If lobjLogo.DataSet.Tables(0).Rows.Count = 0 Then Return
+        Dim lobjBytes As Object = lobjLogo.DataSet.Tables(0).Rows(0)("APP_IMAGE")
+        If Not TypeOf lobjBytes Is Byte() Then Return
+        Using lobjImage As Image = Image.FromStream(New IO.MemoryStream(CType(lobjBytes, Byte())))
+            Dim lsngScale As Single = Math.Min(vobjBounds.Width / lobjImage.Width, vobjBounds.Height / lobjImage.Height)
+            vobjGraphics.DrawImage(lobjImage, vobjBounds.Left, vobjBounds.Top, lobjImage.Width * lsngScale, lobjImage.Height * lsngScale)
+        End Using
     End Sub
 
     ''' <summary>
