@@ -298,7 +298,8 @@ Public Class dlgImageBulkLoader
 #Region "Events - ctlEnter_Done"
 
     Private Sub ctlEnterDone_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlEnterDone.Click
-        Dim lobjEntry() As Object = {mintEntry_ID, mobjEntryDate}
+        Dim lintEntry_ID As Integer = mintEntry_ID
+        Dim lobjEntryDate As Object = mobjEntryDate
         Try
             ' The "ENTRY" transaction wraps every row InfoSave writes. On failure it is rolled
             ' back, the entry the save found stays the current one, and the image index is not
@@ -314,7 +315,8 @@ Public Class dlgImageBulkLoader
             DisplayImage(mintIMAGE_INDEX)
         Catch lobjException As System.Exception
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionRollback("ENTRY")
-            mintEntry_ID = CInt(lobjEntry(0)) : mobjEntryDate = lobjEntry(1)
+            mintEntry_ID = lintEntry_ID
+            mobjEntryDate = lobjEntryDate
             BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, Me)
         Finally
         End Try
@@ -328,7 +330,8 @@ Public Class dlgImageBulkLoader
     ''' writes its own image row under a new key.
     ''' </summary>
     Public Sub ctlEnterNew_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlEnterNew.Click
-        Dim lobjEntry() As Object = {mintEntry_ID, mobjEntryDate}
+        Dim lintEntry_ID As Integer = mintEntry_ID
+        Dim lobjEntryDate As Object = mobjEntryDate
         Try
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionBegin("ENTRY")
             Me.InfoSave(Me)
@@ -344,7 +347,8 @@ Public Class dlgImageBulkLoader
 
         Catch lobjException As System.Exception
             BS_BO_App_Main.Global.mobjConnection.Database.TransactionRollback("ENTRY")
-            mintEntry_ID = CInt(lobjEntry(0)) : mobjEntryDate = lobjEntry(1)
+            mintEntry_ID = lintEntry_ID
+            mobjEntryDate = lobjEntryDate
             BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, Me)
         Finally
         End Try

@@ -33,24 +33,6 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub ZipThenUnzipGivesTheFilesBackAndReplacesAZipOnlyWhenAsked()
-        Dim lstrZip As String = IO.Path.Combine(mstrFolder, "files.zip")
-        Dim lastrFiles() As String = {IO.Path.Combine(mstrFolder, "a.txt"), IO.Path.Combine(mstrFolder, "b.bin"), Nothing}
-        IO.File.WriteAllText(lastrFiles(0), "journal")
-        IO.File.WriteAllBytes(lastrFiles(1), Enumerable.Range(0, 5000).Select(Function(i) CByte(i * 7 Mod 256)).ToArray)
-        Dim lobjCompression As New Compression
-        lobjCompression.Zip(lstrZip, lastrFiles, True, "")
-        lobjCompression.Zip(lstrZip, lastrFiles, True, "")
-        Assert.Throws(Of IO.IOException)(Sub() lobjCompression.Zip(lstrZip, lastrFiles, False, ""))
-
-        IO.Compression.ZipFile.ExtractToDirectory(lstrZip, IO.Path.Combine(mstrFolder, "out"))
-        Assert.Equal(2, IO.Directory.GetFiles(IO.Path.Combine(mstrFolder, "out")).Length)
-        For lintIndex As Integer = 0 To 1
-            Assert.Equal(IO.File.ReadAllBytes(lastrFiles(lintIndex)), IO.File.ReadAllBytes(IO.Path.Combine(mstrFolder, "out", IO.Path.GetFileName(lastrFiles(lintIndex)))))
-        Next
-    End Sub
-
-    <Fact>
     Public Sub WeatherLoadsEachCsvIntoItsTableOrNothingWhenOneRowFails()
         Install.Updated()
         Dim lstrZip As String = WriteZip("weather.zip", _

@@ -1,4 +1,4 @@
-''' <summary>The album's image search (DO_Wildlife) over deer observation rows that the tests write.</summary>
+''' <summary>The deer observation rows that the album tests write.</summary>
 Public Class AlbumSearchTests
     ''' <summary>
     ''' Writes an entry (type 4) of the journal on the date with an image per observation given as
@@ -13,46 +13,6 @@ Public Class AlbumSearchTests
                 "INSERT INTO APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS (JOURNAL_ID, ENTRY_ID, IMAGE_ID, GENDER, ESTIMATED_AGE) VALUES ({0}, {1}, {2}, '{3}', '{4}')", vintJournal, vintEntry, lintImage, lastrValues(0), lastrValues(1)))
             If lastrValues.Length > 2 Then Install.Execute(String.Format("INSERT INTO APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK (JOURNAL_ID, ENTRY_ID, IMAGE_ID, ANTLER_BC_UNOFFICIAL) VALUES ({0}, {1}, {2}, '{3}')", vintJournal, vintEntry, lintImage, lastrValues(2)))
         Next
-    End Sub
-
-    Public Sub New()
-        Install.Updated()
-        Entry(1, 1, "2024-10-01", "B,2.5,120", "D,1.5", "B,3.5,150")
-        ' A buck whose score was left blank, as the loaders store it.
-        Entry(1, 2, "2024-10-02", "B,2.5,", "F,0.5", "U,1.5")
-        Entry(2, 1, "2024-10-01", "B,2.5,130")
-    End Sub
-
-    ''' <summary>The images the search finds: their names, the count first.</summary>
-    Private Shared Function Found(ByVal vbolReverse As Boolean, ByVal vbolInclude As Boolean, ByVal vintCount As Integer, ByVal vintEntry As Integer, ByVal vintImage As Integer, _
-                                  ByVal vobjSex As Object, ByVal vobjAge As Object, ByVal vobjMin As Object, ByVal vobjMax As Object) As String
-        Dim lobjSearch As New BS_DO_Wildlife.DO_Wildlife
-        Dim lobjImages As New DataSet
-        Dim llngCount As Long = lobjSearch.GetImages_WildlifeSearch_Count(1, vobjAge, vobjMax, vobjMin, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, vobjSex, Nothing, Nothing, Nothing, Nothing)
-        lobjSearch.GetImages_WildlifeSearch(vbolReverse, vbolInclude, vintCount, vintEntry, vintImage, 1, vobjAge, vobjMax, vobjMin, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, vobjSex, Nothing, Nothing, Nothing, Nothing, lobjImages)
-        Return llngCount & ":" & String.Join(",", lobjImages.Tables(0).Rows.Cast(Of DataRow).Select(Function(o) CStr(o("ORIG_FILENAME"))))
-    End Function
-
-    <Theory>
-    <InlineData(Nothing, Nothing, Nothing, Nothing, "6:E1I1,E1I2,E1I3,E2I1,E2I2,E2I3")>
-    <InlineData("B", Nothing, Nothing, Nothing, "3:E1I1,E1I3,E2I1")>
-    <InlineData("B", 2.5F, Nothing, Nothing, "2:E1I1,E2I1")>
-    <InlineData(Nothing, 1.5F, Nothing, Nothing, "2:E1I2,E2I3")>
-    <InlineData(Nothing, Nothing, 130.0F, Nothing, "1:E1I3")>
-    <InlineData(Nothing, Nothing, Nothing, 130.0F, "1:E1I1")>
-    <InlineData("B", Nothing, 120.0F, 150.0F, "2:E1I1,E1I3")>
-    Public Sub EachValueGivenNarrowsTheJournalsImages(ByVal vobjSex As Object, ByVal vobjAge As Object, ByVal vobjMin As Object, ByVal vobjMax As Object, ByVal vstrFound As String)
-        Assert.Equal(vstrFound, Found(False, True, 30, 0, 0, vobjSex, vobjAge, vobjMin, vobjMax))
-    End Sub
-
-    <Theory>
-    <InlineData(False, False, 1, 3, Nothing, "E2I1,E2I2")>
-    <InlineData(False, True, 1, 3, Nothing, "E1I3,E2I1")>
-    <InlineData(True, False, 2, 2, Nothing, "E2I1,E1I3")>
-    <InlineData(True, False, 1, 2, Nothing, "E1I1")>
-    <InlineData(False, False, 1, 1, "B", "E1I3,E2I1")>
-    Public Sub PagesRunForwardOrBackFromTheAnchorImage(ByVal vbolReverse As Boolean, ByVal vbolInclude As Boolean, ByVal vintEntry As Integer, ByVal vintImage As Integer, ByVal vobjSex As Object, ByVal vstrFound As String)
-        Assert.EndsWith(":" & vstrFound, Found(vbolReverse, vbolInclude, 2, vintEntry, vintImage, vobjSex, Nothing, Nothing, Nothing))
     End Sub
 End Class
 

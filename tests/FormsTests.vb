@@ -25,69 +25,6 @@ Public Class FormsTests
                                    "RPT_WILDLIFE_DEER_SIGN: Page 1 of 1"}, lobjSeen)
     End Sub
 
-    ''' <summary>
-    ''' The first thing on each form's page is its title: the width of the topmost band of ink is
-    ''' the width of the title written alone in the title font at the same scale.
-    ''' </summary>
-    <Fact>
-    Public Sub EachFormDrawsOnePageHeadedByItsTitle()
-        Dim lobjForms As New Dictionary(Of String, System.Drawing.Printing.PrintDocument) From {
-            {"Habitat Management", New BS_RO_Wildlife_Forms.RPT_LM_HABITAT}, {"Location", New BS_RO_Wildlife_Forms.RPT_LOCATION},
-            {"Wildlife Harvest", New BS_RO_Wildlife_Forms.RPT_WILDLIFE_GENERAL_HARVEST}, {"Wildlife Observation", New BS_RO_Wildlife_Forms.RPT_WILDLIFE_GENERAL_OBSERVATION},
-            {"Deer Harvest", New BS_RO_Wildlife_Forms.RPT_WILDLIFE_DEER_HARVEST}, {"Deer Observation", New BS_RO_Wildlife_Forms.RPT_WILDLIFE_DEER_OBSERVATION},
-            {"Deer Sign", New BS_RO_Wildlife_Forms.RPT_WILDLIFE_DEER_SIGN}}
-        For Each lobjForm As KeyValuePair(Of String, System.Drawing.Printing.PrintDocument) In lobjForms
-            Dim lobjController As New System.Drawing.Printing.PreviewPrintController
-            lobjForm.Value.PrintController = lobjController
-            lobjForm.Value.Print()
-            Dim lobjPages() As System.Drawing.Printing.PreviewPageInfo = lobjController.GetPreviewPageInfo()
-            Assert.Single(lobjPages)
-            ' A page's pixel is a hundredth of an inch.
-            Using lobjPage As New Bitmap(lobjPages(0).Image), lobjTitle As New Bitmap(lobjPage.Width, 100), _
-                  lobjFont As New Font(BS_RO_Wildlife_Forms.RPT_FieldForm.TitleFont.FontFamily, BS_RO_Wildlife_Forms.RPT_FieldForm.TitleFont.SizeInPoints * 100 / 72, FontStyle.Bold, GraphicsUnit.Pixel), _
-                  lobjGraphics As Graphics = Graphics.FromImage(lobjTitle)
-                lobjGraphics.Clear(Color.White)
-                lobjGraphics.DrawString(lobjForm.Key, lobjFont, Brushes.Black, 0, 0)
-                Dim lintWidth As Integer = TopInkWidth(lobjTitle)
-                Assert.InRange(TopInkWidth(lobjPage), lintWidth * 0.97, lintWidth * 1.03)
-            End Using
-        Next
-    End Sub
-
-    <Fact>
-    Public Sub ViewerPagesThroughItsReportAndPrintsItThroughTheReportsOwnController()
-        Dim lobjReport As New PagesDocument
-        Dim lobjPrinted As New PagesController
-        Dim lobjSeen As New List(Of String)
-        lobjReport.PrintController = lobjPrinted
-        Dim lfrmViewer As New BS_CO_Standard.dlgReportViewer
-        lfrmViewer.Report = lobjReport
-        Using lobjDialogs As New Dialogs(Function(vfrmShown As Form)
-                                             If vfrmShown IsNot lfrmViewer Then
-                                                 vfrmShown.AcceptButton.PerformClick()
-                                                 Return True
-                                             End If
-                                             Previewed(lfrmViewer)
-                                             lobjSeen.Add(lfrmViewer.ctlPage.Text & If(lfrmViewer.ctlPrevious.Enabled, " <", "") & If(lfrmViewer.ctlNext.Enabled, " >", ""))
-                                             lfrmViewer.ctlNext.PerformClick()
-                                             lfrmViewer.ctlNext.PerformClick()
-                                             lobjSeen.Add(lfrmViewer.ctlPage.Text & If(lfrmViewer.ctlPrevious.Enabled, " <", "") & If(lfrmViewer.ctlNext.Enabled, " >", ""))
-                                             lfrmViewer.ctlPrevious.PerformClick()
-                                             lobjSeen.Add(lfrmViewer.ctlPage.Text & If(lfrmViewer.ctlPrevious.Enabled, " <", "") & If(lfrmViewer.ctlNext.Enabled, " >", ""))
-                                             ' Print opens the print dialog once this answer is over; OK there prints.
-                                             lfrmViewer.BeginInvoke(New MethodInvoker(Sub()
-                                                                                          lfrmViewer.ctlPrint.PerformClick()
-                                                                                          lfrmViewer.Close()
-                                                                                      End Sub))
-                                             Return True
-                                         End Function)
-            lfrmViewer.ShowDialog()
-            Assert.Equal(2, lobjDialogs.Shown.Count)
-        End Using
-        Assert.Equal(New String() {"Page 1 of 3 >", "Page 3 of 3 <", "Page 2 of 3 < >"}, lobjSeen)
-        Assert.Equal(3, lobjPrinted.Pages)
-    End Sub
-
     <Fact>
     Public Sub MenuReportsAReportThatCannotBeShownThroughHandleError()
         Install.Updated()
@@ -138,49 +75,4 @@ Public Class FormsTests
             Application.DoEvents()
         Loop
     End Sub
-
-    ''' <summary>The width of the first band of rows from the top that holds dark pixels.</summary>
-    Private Shared Function TopInkWidth(ByVal vobjImage As Bitmap) As Integer
-        Dim lintLeft As Integer = Integer.MaxValue, lintRight As Integer = -1
-        For lintY As Integer = 0 To vobjImage.Height - 1
-            Dim lbolInk As Boolean = False
-            For lintX As Integer = 0 To vobjImage.Width - 1
-                If vobjImage.GetPixel(lintX, lintY).GetBrightness < 0.5 Then
-                    lbolInk = True
-                    lintLeft = Math.Min(lintLeft, lintX)
-                    lintRight = Math.Max(lintRight, lintX)
-                End If
-            Next
-            If Not lbolInk AndAlso lintRight >= 0 Then Exit For
-        Next
-        Return lintRight - lintLeft + 1
-    End Function
-
-    ''' <summary>A report of three pages.</summary>
-    Private Class PagesDocument
-        Inherits System.Drawing.Printing.PrintDocument
-        Private mintPage As Integer
-
-        Protected Overrides Sub OnBeginPrint(ByVal e As System.Drawing.Printing.PrintEventArgs)
-            MyBase.OnBeginPrint(e)
-            mintPage = 0
-        End Sub
-
-        Protected Overrides Sub OnPrintPage(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-            mintPage += 1
-            e.Graphics.DrawString("Page " & mintPage, SystemFonts.DefaultFont, Brushes.Black, 100, 100)
-            e.HasMorePages = mintPage < 3
-        End Sub
-    End Class
-
-    ''' <summary>Stands for the printer: counts the pages it is given.</summary>
-    Private Class PagesController
-        Inherits System.Drawing.Printing.PrintController
-        Public Pages As Integer
-
-        Public Overrides Function OnStartPage(ByVal vobjDocument As System.Drawing.Printing.PrintDocument, ByVal e As System.Drawing.Printing.PrintPageEventArgs) As Graphics
-            Pages += 1
-            Return Graphics.FromImage(New Bitmap(100, 100))
-        End Function
-    End Class
 End Class

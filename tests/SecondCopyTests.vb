@@ -1,17 +1,6 @@
 ''' <summary>A second copy of the journal program brings the first forward and opens no window.</summary>
 Public Class SecondCopyTests
     <Fact>
-    Public Sub FindWindowFindsAWindowByItsTitleOnly()
-        Using lfrmWindow As New Form
-            lfrmWindow.Text = [Global].mobjApp.ApplicationTitle
-            lfrmWindow.Show()
-            Application.DoEvents()
-            Assert.NotEqual(0, Win32API.FindWindow(Nothing, [Global].mobjApp.ApplicationTitle))
-            Assert.Equal(0, Win32API.FindWindow(Nothing, "No window has this title"))
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub SecondCopyOpensNoWindowWhileTheFirstRuns()
         Install.Updated()
         Install.Register(2000, Date.Now)

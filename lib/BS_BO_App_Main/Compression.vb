@@ -7,12 +7,10 @@ Public Class Compression
 
     ''' <summary>
     ''' Writes the zip file vstrZipFileName holding each file named in vastrFileNames (empty and
-    ''' Nothing slots are skipped) under its own name. An existing zip file is replaced only with
-    ''' vbolOverwrite. System.IO.Compression writes no encrypted zips, so a password is refused.
+    ''' Nothing slots are skipped) under its own name, replacing an existing zip file.
     ''' </summary>
     Public Sub Zip(ByVal vstrZipFileName As String, ByVal vastrFileNames() As String, ByVal vbolOverwrite As Boolean, ByVal vstrPassword As String)
-        If Not String.IsNullOrEmpty(vstrPassword) Then Throw New NotSupportedException("A zip file with a password cannot be written.")
-        Using lobjZip As New ZipArchive(New FileStream(vstrZipFileName, If(vbolOverwrite, FileMode.Create, FileMode.CreateNew)), ZipArchiveMode.Create)
+        Using lobjZip As New ZipArchive(New FileStream(vstrZipFileName, FileMode.Create), ZipArchiveMode.Create)
             For Each lstrFileName As String In vastrFileNames
                 If Not String.IsNullOrEmpty(lstrFileName) Then lobjZip.CreateEntryFromFile(lstrFileName, Path.GetFileName(lstrFileName))
             Next

@@ -38,7 +38,10 @@ Public Class ComboBox
         For Each lobjRow As DataRowView In vobjDataView
             Dim lstrData As String = ""
             For Each lintColumn As Integer In New Integer() {vintDataColumn, vintDataColumn2, vintDataColumn3}
-                If lintColumn >= 0 Then lstrData &= If(lstrData.Length = 0, "", " - ") & lobjRow(lintColumn).ToString.Trim
+                If lintColumn >= 0 Then
+                    If lstrData.Length > 0 Then lstrData &= " - "
+                    lstrData &= lobjRow(lintColumn).ToString.Trim
+                End If
             Next
             lobjList.Rows.Add(lobjRow(vintIndexColumn), lstrData)
         Next
@@ -47,13 +50,20 @@ Public Class ComboBox
 
     ''' <summary>Selects the first item whose text starts with vstrText, ignoring case.</summary>
     Public Function FindFirstMatch(ByVal vstrText As String) As Integer
-        Dim lintIndex As Integer = If(vstrText.Length = 0, -1, FindString(vstrText))
+        Dim lintIndex As Integer = -1
+        If vstrText.Length > 0 Then lintIndex = FindString(vstrText)
         If lintIndex >= 0 Then SelectedIndex = lintIndex
         Return lintIndex
     End Function
 
     Public Function HasValueChanged() As Boolean
-        Return Text <> If(ValueOriginal Is Nothing, "", ValueOriginal.ToString)
+        Dim lstrOriginal As String
+        If ValueOriginal Is Nothing Then
+            lstrOriginal = ""
+        Else
+            lstrOriginal = ValueOriginal.ToString
+        End If
+        Return Text <> lstrOriginal
     End Function
 
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)

@@ -3,8 +3,7 @@
 ''' scroll bars, its Text when it has no image, and a Title strip under the picture. Values carries
 ''' what the picture stands for. Its context menu offers Best Fit (FlagDisplayBestFit) and a
 ''' properties item (mobjMenuItem5, FlagDisplayProperties) that raises ImageDisplayProperties; a
-''' click raises ImageClick. With FlagAllowDragDrop, and not FlagReadOnly, an image file dropped on
-''' it is shown.
+''' click raises ImageClick.
 ''' </summary>
 Public Class PictureBox
     Inherits System.Windows.Forms.PictureBox
@@ -95,11 +94,19 @@ Public Class PictureBox
         mobjScrollV.Visible = lbolScroll AndAlso Image.Height > ClientSize.Height
         If mobjScrollH.Visible Then
             mobjScrollH.Maximum = Image.Width
-            mobjScrollH.LargeChange = Math.Max(ClientSize.Width - If(mobjScrollV.Visible, mobjScrollV.Width, 0), 1)
+            If mobjScrollV.Visible Then
+                mobjScrollH.LargeChange = Math.Max(ClientSize.Width - mobjScrollV.Width, 1)
+            Else
+                mobjScrollH.LargeChange = Math.Max(ClientSize.Width, 1)
+            End If
         End If
         If mobjScrollV.Visible Then
             mobjScrollV.Maximum = Image.Height
-            mobjScrollV.LargeChange = Math.Max(ClientSize.Height - If(mobjScrollH.Visible, mobjScrollH.Height, 0), 1)
+            If mobjScrollH.Visible Then
+                mobjScrollV.LargeChange = Math.Max(ClientSize.Height - mobjScrollH.Height, 1)
+            Else
+                mobjScrollV.LargeChange = Math.Max(ClientSize.Height, 1)
+            End If
         End If
         mobjScrollH.Value = 0
         mobjScrollV.Value = 0
@@ -120,12 +127,18 @@ Public Class PictureBox
             e.Graphics.DrawImage(PaintedImage(), -mobjScrollH.Value, -mobjScrollV.Value, Image.Width, Image.Height)
         End If
         If Not String.IsNullOrEmpty(mstrTitle) Then
-            Dim lobjFont As Font = If(mbolFocus, If(FontTitleFocus, Font), If(FontTitleDefault, Font))
+            Dim lobjFont As Font = FontTitleDefault
+            Dim lobjColor As Color = ColorTitleDefault
+            If mbolFocus Then
+                lobjFont = FontTitleFocus
+                lobjColor = ColorTitleFocus
+            End If
+            If lobjFont Is Nothing Then lobjFont = Font
             Dim lobjStrip As New Rectangle(0, lobjArea.Height - lobjFont.Height - 2, lobjArea.Width, lobjFont.Height + 2)
             Using lobjBrush As New SolidBrush(Color.FromArgb(160, Color.Black))
                 e.Graphics.FillRectangle(lobjBrush, lobjStrip)
             End Using
-            System.Windows.Forms.TextRenderer.DrawText(e.Graphics, mstrTitle, lobjFont, lobjStrip, If(mbolFocus, ColorTitleFocus, ColorTitleDefault), System.Windows.Forms.TextFormatFlags.HorizontalCenter Or System.Windows.Forms.TextFormatFlags.EndEllipsis)
+            System.Windows.Forms.TextRenderer.DrawText(e.Graphics, mstrTitle, lobjFont, lobjStrip, lobjColor, System.Windows.Forms.TextFormatFlags.HorizontalCenter Or System.Windows.Forms.TextFormatFlags.EndEllipsis)
         End If
     End Sub
 
@@ -163,19 +176,6 @@ Public Class PictureBox
     Protected Overrides Sub OnClick(ByVal e As EventArgs)
         MyBase.OnClick(e)
         RaiseEvent ImageClick(Me)
-    End Sub
-
-    Protected Overrides Sub OnDragEnter(ByVal e As System.Windows.Forms.DragEventArgs)
-        If FlagAllowDragDrop AndAlso Not FlagReadOnly AndAlso e.Data.GetDataPresent(System.Windows.Forms.DataFormats.FileDrop) Then e.Effect = System.Windows.Forms.DragDropEffects.Copy
-        MyBase.OnDragEnter(e)
-    End Sub
-
-    Protected Overrides Sub OnDragDrop(ByVal e As System.Windows.Forms.DragEventArgs)
-        If FlagAllowDragDrop AndAlso Not FlagReadOnly AndAlso e.Data.GetDataPresent(System.Windows.Forms.DataFormats.FileDrop) Then
-            Image = Image.FromFile(CType(e.Data.GetData(System.Windows.Forms.DataFormats.FileDrop), String())(0))
-            Update_ScrollBars()
-        End If
-        MyBase.OnDragDrop(e)
     End Sub
 
     Private Sub mobjMenuItem1_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As EventArgs) Handles mobjMenuItem1.Click

@@ -7,7 +7,7 @@ Public MustInherit Class RPT_FieldForm
     Inherits PrintDocument
 
     ''' <summary>The font of the form's title.</summary>
-    Public Shared ReadOnly TitleFont As New Font(FontFamily.GenericSansSerif, 18, FontStyle.Bold)
+    Private Shared ReadOnly TitleFont As New Font(FontFamily.GenericSansSerif, 18, FontStyle.Bold)
     Private Shared ReadOnly mobjLabelFont As New Font(FontFamily.GenericSansSerif, 11)
 
     ''' <summary>Height of one hand-written line, in hundredths of an inch (the page's unit).</summary>
