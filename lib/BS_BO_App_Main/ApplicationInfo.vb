@@ -84,7 +84,13 @@ Public Class ApplicationInfo
         Dim lstrFolder As String = Path.GetDirectoryName(vstrSearchSpec)
         Dim lstrPattern As String = Path.GetFileName(vstrSearchSpec)
         If Not Directory.Exists(lstrFolder) Then Exit Sub
-        For Each lstrFile As String In Directory.GetFiles(lstrFolder, lstrPattern, If(vbolRecursive, SearchOption.AllDirectories, SearchOption.TopDirectoryOnly))
+        Dim lobjSearchOption As SearchOption
+        If vbolRecursive Then
+            lobjSearchOption = SearchOption.AllDirectories
+        Else
+            lobjSearchOption = SearchOption.TopDirectoryOnly
+        End If
+        For Each lstrFile As String In Directory.GetFiles(lstrFolder, lstrPattern, lobjSearchOption)
             robjFiles.Push(lstrFile)
         Next
     End Sub

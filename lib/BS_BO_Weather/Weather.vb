@@ -26,7 +26,13 @@ Public Class Weather
                                 Dim lastrValues() As String = lobjParser.ReadFields()
                                 Dim lobjCommand As IDbCommand = lobjDatabase.CreateCommand(lstrSQL)
                                 For lintIndex As Integer = 0 To lastrColumns.Length - 1
-                                    lobjDatabase.AddParameter(lobjCommand, lastrParameters(lintIndex), If(lastrValues(lintIndex) = "", Nothing, lastrValues(lintIndex)))
+                                    Dim lstrValue As String
+                                    If lastrValues(lintIndex) = "" Then
+                                        lstrValue = Nothing
+                                    Else
+                                        lstrValue = lastrValues(lintIndex)
+                                    End If
+                                    lobjDatabase.AddParameter(lobjCommand, lastrParameters(lintIndex), lstrValue)
                                 Next
                                 lobjDatabase.ExecuteNonQuery(lobjCommand)
                             Loop

@@ -55,7 +55,11 @@ Public Class Database
     Public Sub AddParameter(ByVal vobjCommand As IDbCommand, ByVal vstrName As String, ByVal vobjValue As Object)
         Dim lobjParameter As IDbDataParameter = vobjCommand.CreateParameter
         lobjParameter.ParameterName = vstrName
-        lobjParameter.Value = If(vobjValue Is Nothing, DBNull.Value, vobjValue)
+        If vobjValue Is Nothing Then
+            lobjParameter.Value = DBNull.Value
+        Else
+            lobjParameter.Value = vobjValue
+        End If
         vobjCommand.Parameters.Add(lobjParameter)
     End Sub
 

@@ -9,7 +9,10 @@ Public Class dlgAbout
     Public WithEvents ctlOK As New BS_CTRL_Base.Button
 
     Public Sub New()
-        Dim lobjAssembly As Reflection.Assembly = If(Reflection.Assembly.GetEntryAssembly(), GetType(dlgAbout).Assembly)
+        Dim lobjAssembly As Reflection.Assembly = Reflection.Assembly.GetEntryAssembly()
+        If lobjAssembly Is Nothing Then
+            lobjAssembly = GetType(dlgAbout).Assembly
+        End If
         Text = "About"
         ctlTitle.Text = mobjApp.ApplicationTitle
         ctlTitle.Font = New Font(Font.FontFamily, 12, FontStyle.Bold)

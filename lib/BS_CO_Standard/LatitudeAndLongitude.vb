@@ -89,13 +89,28 @@ Public Class LatitudeAndLongitude
             If vobjSender Is lactlRow(0) Then
                 Dim lbolNumber As Boolean = Double.TryParse(lactlRow(0).Text.Trim, Globalization.NumberStyles.Float, lobjCulture, ldblValue)
                 Dim ldblMinutes As Double = (Math.Abs(ldblValue) - Math.Floor(Math.Abs(ldblValue))) * 60
-                lactlRow(1).Text = If(lbolNumber, If(ldblValue < 0, "-", "") & Math.Floor(Math.Abs(ldblValue)).ToString(lobjCulture), "")
+                If Not lbolNumber Then
+                    lactlRow(1).Text = ""
+                ElseIf ldblValue < 0 Then
+                    lactlRow(1).Text = "-" & Math.Floor(Math.Abs(ldblValue)).ToString(lobjCulture)
+                Else
+                    lactlRow(1).Text = Math.Floor(Math.Abs(ldblValue)).ToString(lobjCulture)
+                End If
                 If lactlRow(2).AllowDecimal Then
-                    lactlRow(2).Text = If(lbolNumber, Math.Round(ldblMinutes, 4).ToString(lobjCulture), "")
+                    If lbolNumber Then
+                        lactlRow(2).Text = Math.Round(ldblMinutes, 4).ToString(lobjCulture)
+                    Else
+                        lactlRow(2).Text = ""
+                    End If
                     lactlRow(3).Text = ""
                 Else
-                    lactlRow(2).Text = If(lbolNumber, Math.Floor(ldblMinutes).ToString(lobjCulture), "")
-                    lactlRow(3).Text = If(lbolNumber, Math.Round((ldblMinutes - Math.Floor(ldblMinutes)) * 60, 2).ToString(lobjCulture), "")
+                    If lbolNumber Then
+                        lactlRow(2).Text = Math.Floor(ldblMinutes).ToString(lobjCulture)
+                        lactlRow(3).Text = Math.Round((ldblMinutes - Math.Floor(ldblMinutes)) * 60, 2).ToString(lobjCulture)
+                    Else
+                        lactlRow(2).Text = ""
+                        lactlRow(3).Text = ""
+                    End If
                 End If
             ElseIf (lactlRow(1).Text & lactlRow(2).Text & lactlRow(3).Text).Trim.Length = 0 Then
                 lactlRow(0).Text = ""

@@ -90,13 +90,23 @@ Public Class PropertyAndLocation
             ltblLocations.DefaultView.RowFilter = "PROPERTY_ID = " & mobjPROPERTY_ID & " AND PROPERTY_JOURNAL_ID = " & mobjPROPERTY_JOURNAL_ID
         End If
         ltblLocations.DefaultView.Sort = "LOCATION_NAME"
-        Fill(ctlLocation, ltblLocations.DefaultView, "LOCATION_ID", "LOCATION_NAME", CStr(If(mobjLOCATION_ID, "")))
+        Dim lstrLOCATION_ID As String
+        If mobjLOCATION_ID Is Nothing Then
+            lstrLOCATION_ID = ""
+        Else
+            lstrLOCATION_ID = CStr(mobjLOCATION_ID)
+        End If
+        Fill(ctlLocation, ltblLocations.DefaultView, "LOCATION_ID", "LOCATION_NAME", lstrLOCATION_ID)
         Location_Chosen()
     End Sub
 
     Private Sub Location_Chosen()
         Dim lobjKey As Object = ctlLocation.SelectedValue
-        mobjLOCATION_ID = If(lobjKey Is Nothing OrElse IsDBNull(lobjKey), Nothing, CObj(CInt(lobjKey)))
+        If lobjKey Is Nothing OrElse IsDBNull(lobjKey) Then
+            mobjLOCATION_ID = Nothing
+        Else
+            mobjLOCATION_ID = CObj(CInt(lobjKey))
+        End If
     End Sub
 
     Private Sub ctlProperty_SelectedIndexChanged(ByVal vobjSender As Object, ByVal vobjEventArgs As EventArgs) Handles ctlProperty.SelectedIndexChanged

@@ -112,13 +112,33 @@ Public MustInherit Class mdcDirectory
     ''' changed, so that saving keeps it. Nothing for an empty field.
     ''' </summary>
     Protected Function Value(ByVal vstrColumn As String) As Object
-        Dim lctlField As Control = mobjFields.Find(Function(o) o.Name = vstrColumn)
-        If lctlField Is Nothing Then Return If(mrowEdit Is Nothing, Nothing, mrowEdit(vstrColumn))
+        Dim lctlField As Control = Nothing
+        For Each lctlItem As Control In mobjFields
+            If lctlItem.Name = vstrColumn Then
+                lctlField = lctlItem
+                Exit For
+            End If
+        Next
+        If lctlField Is Nothing Then
+            If mrowEdit Is Nothing Then
+                Return Nothing
+            Else
+                Return mrowEdit(vstrColumn)
+            End If
+        End If
         If TypeOf lctlField Is ComboBox Then
             Dim lobjValue As Object = CType(lctlField, ComboBox).SelectedValue
-            Return If(lobjValue Is Nothing OrElse IsDBNull(lobjValue), Nothing, lobjValue)
+            If lobjValue Is Nothing OrElse IsDBNull(lobjValue) Then
+                Return Nothing
+            Else
+                Return lobjValue
+            End If
         End If
-        Return If(lctlField.Text.Trim.Length = 0, Nothing, lctlField.Text.Trim)
+        If lctlField.Text.Trim.Length = 0 Then
+            Return Nothing
+        Else
+            Return lctlField.Text.Trim
+        End If
     End Function
 
     Public Overrides Sub InfoRefresh(ByVal vobjSender As Object)
@@ -191,7 +211,12 @@ Public MustInherit Class mdcDirectory
 
     ''' <summary>Deletes the row chosen in the list, or else the row in the fields.</summary>
     Public Overrides Sub InfoDelete(ByVal vobjSender As Object)
-        Dim lrowRow As DataRow = If(ctlList.SelectedIndices.Count > 0, mobjView(ctlList.SelectedIndices(0)).Row, mrowEdit)
+        Dim lrowRow As DataRow
+        If ctlList.SelectedIndices.Count > 0 Then
+            lrowRow = mobjView(ctlList.SelectedIndices(0)).Row
+        Else
+            lrowRow = mrowEdit
+        End If
         If lrowRow Is Nothing Then Throw New Exception("[INPUTERROR]Please choose the entry to delete.")
         DeleteRow(lrowRow("JOURNAL_ID"), lrowRow(mstrKey))
     End Sub

@@ -21,7 +21,13 @@ Public Class dlgEntryDeerObservation
             Dim lctlCaption As New BS_CTRL_Base.Label
             lctlCaption.Text = lastrCaptions(lintLine)
             lctlCaption.UseMnemonic = False
-            lctlCaption.SetBounds(12, 14 + lintLine * 28, If(lactlValues(lintLine) Is Nothing, 276, 116), 20)
+            Dim lintWidth As Integer
+            If lactlValues(lintLine) Is Nothing Then
+                lintWidth = 276
+            Else
+                lintWidth = 116
+            End If
+            lctlCaption.SetBounds(12, 14 + lintLine * 28, lintWidth, 20)
             Controls.Add(lctlCaption)
             If lactlValues(lintLine) IsNot Nothing Then
                 lactlValues(lintLine).SetBounds(132, 14 + lintLine * 28, 160, 20)
@@ -41,7 +47,11 @@ Public Class dlgEntryDeerObservation
         lobjEntry.Populate(Nothing, mobjEntry_ID, mobjJournal_ID)
         If lobjEntry.DataSet.APP_ENTRY_JOURNAL.Rows.Count = 0 Then Throw New Exception("The entry " & mobjEntry_ID.ToString & " was not found.")
         Dim lobjRow As DataRow = lobjEntry.DataSet.APP_ENTRY_JOURNAL.Rows(0)
-        ctlDate.Text = If(IsDate(lobjRow("ENTRY_DATE")), CDate(lobjRow("ENTRY_DATE")).ToLongDateString, lobjRow("ENTRY_DATE").ToString)
+        If IsDate(lobjRow("ENTRY_DATE")) Then
+            ctlDate.Text = CDate(lobjRow("ENTRY_DATE")).ToLongDateString
+        Else
+            ctlDate.Text = lobjRow("ENTRY_DATE").ToString
+        End If
         ctlDescription.Text = lobjRow("ENTRY_DESC").ToString
         Text = "Deer Observation - " & ctlDate.Text
         ctlImageViewer.InfoRefresh(mobjEntry_ID, mobjJournal_ID)
@@ -61,8 +71,16 @@ Public Class dlgEntryDeerObservation
             With CType(lobjObservation.DataSet.APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS.Rows(0), BS_DO_Wildlife.DS_APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS.APP_ENTRY_WILDLIFE_DEER_OBSERVATIONSRow)
                 ' GENDER holds the first letter the loaders store.
                 Dim lintGender As Integer = Array.IndexOf(New String() {"B", "D", "F", "U"}, .GENDER.ToString)
-                ctlGender.Text = If(lintGender < 0, .GENDER.ToString, New String() {"Buck", "Doe", "Fawn", "Unknown"}(lintGender))
-                ctlAge.Text = If(.IsESTIMATED_AGENull, "", .ESTIMATED_AGE.ToString & " yrs.")
+                If lintGender < 0 Then
+                    ctlGender.Text = .GENDER.ToString
+                Else
+                    ctlGender.Text = New String() {"Buck", "Doe", "Fawn", "Unknown"}(lintGender)
+                End If
+                If .IsESTIMATED_AGENull Then
+                    ctlAge.Text = ""
+                Else
+                    ctlAge.Text = .ESTIMATED_AGE.ToString & " yrs."
+                End If
             End With
         End If
         lobjBuck.Populate(mobjEntry_ID, lobjImage_ID, mobjJournal_ID)

@@ -56,8 +56,14 @@ Public Class dlgProperties
         Dim lobjJournal As New TBL_APP_JOURNAL
         Dim lintJournal_ID As Integer = CInt(lobjJournal.GetNextPrimaryKey())
         Dim lstrNow As String = Date.Now.ToString("yyyy-MM-dd HH:mm:ss")
+        Dim lstrPassword As String
+        If ctlPassword.Text.Length = 0 Then
+            lstrPassword = Nothing
+        Else
+            lstrPassword = ctlPassword.Text
+        End If
         lobjJournal.InsertUpdate(Nothing, Nothing, Nothing, lstrNow, lstrNow, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, _
-            lintJournal_ID, ctlName.Text.Trim, If(ctlPassword.Text.Length = 0, Nothing, ctlPassword.Text), Values(1), True)
+            lintJournal_ID, ctlName.Text.Trim, lstrPassword, Values(1), True)
         Values(0) = lintJournal_ID
     End Sub
 

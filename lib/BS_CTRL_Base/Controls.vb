@@ -109,7 +109,13 @@ Public Class Button
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
         If Text.Length > 0 AndAlso System.Windows.Forms.TextRenderer.MeasureText(Text, Font).Height > ClientSize.Height - 8 Then
-            System.Windows.Forms.TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText), _
+            Dim lobjColor As Color
+            If Enabled Then
+                lobjColor = ForeColor
+            Else
+                lobjColor = SystemColors.GrayText
+            End If
+            System.Windows.Forms.TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, lobjColor, _
                 System.Windows.Forms.TextFormatFlags.HorizontalCenter Or System.Windows.Forms.TextFormatFlags.VerticalCenter Or System.Windows.Forms.TextFormatFlags.SingleLine)
         End If
     End Sub
@@ -184,6 +190,12 @@ Public Class TextBox
     End Sub
 
     Public Function HasValueChanged() As Boolean
-        Return Text <> If(ValueOriginal Is Nothing, "", ValueOriginal.ToString)
+        Dim lstrOriginal As String
+        If ValueOriginal Is Nothing Then
+            lstrOriginal = ""
+        Else
+            lstrOriginal = ValueOriginal.ToString
+        End If
+        Return Text <> lstrOriginal
     End Function
 End Class

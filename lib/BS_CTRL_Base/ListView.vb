@@ -31,7 +31,12 @@ Public Class ListView
     Private Sub FillItems()
         BeginUpdate()
         Items.Clear()
-        Dim lobjView As DataView = If(TypeOf mobjDataSource Is DataTable, CType(mobjDataSource, DataTable).DefaultView, TryCast(mobjDataSource, DataView))
+        Dim lobjView As DataView
+        If TypeOf mobjDataSource Is DataTable Then
+            lobjView = CType(mobjDataSource, DataTable).DefaultView
+        Else
+            lobjView = TryCast(mobjDataSource, DataView)
+        End If
         If lobjView IsNot Nothing Then
             If AutoDiscover AndAlso Columns.Count = 0 Then
                 For Each lobjColumn As DataColumn In lobjView.Table.Columns

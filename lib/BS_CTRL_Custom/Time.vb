@@ -38,17 +38,37 @@ Public Class Time
             mbolSetting = True
             ctlTimeExact.Checked = IsDate(vobjValue)
             If ctlTimeExact.Checked Then ctlTimeExact.Value = Date.Today.Add(CDate(vobjValue).TimeOfDay)
-            ctlTimeSelection.Text = If(IsDate(vobjValue), CDate(vobjValue).ToShortTimeString, "")
+            If IsDate(vobjValue) Then
+                ctlTimeSelection.Text = CDate(vobjValue).ToShortTimeString
+            Else
+                ctlTimeSelection.Text = ""
+            End If
             mbolSetting = False
-            mobjValue = If(IsDate(vobjValue), CObj(CDate(vobjValue).ToShortTimeString), Nothing)
+            If IsDate(vobjValue) Then
+                mobjValue = CObj(CDate(vobjValue).ToShortTimeString)
+            Else
+                mobjValue = Nothing
+            End If
         End Set
     End Property
 
     Private Sub ctlTimeExact_ValueChanged(ByVal vobjSender As Object, ByVal vobjEventArgs As EventArgs) Handles ctlTimeExact.ValueChanged
-        If Not mbolSetting Then mobjValue = If(ctlTimeExact.Checked, CObj(ctlTimeExact.Value.ToShortTimeString), Nothing)
+        If Not mbolSetting Then
+            If ctlTimeExact.Checked Then
+                mobjValue = CObj(ctlTimeExact.Value.ToShortTimeString)
+            Else
+                mobjValue = Nothing
+            End If
+        End If
     End Sub
 
     Private Sub ctlTimeSelection_TextChanged(ByVal vobjSender As Object, ByVal vobjEventArgs As EventArgs) Handles ctlTimeSelection.TextChanged
-        If Not mbolSetting Then mobjValue = If(ctlTimeSelection.Text.Length = 0, Nothing, CObj(ctlTimeSelection.Text))
+        If Not mbolSetting Then
+            If ctlTimeSelection.Text.Length = 0 Then
+                mobjValue = Nothing
+            Else
+                mobjValue = CObj(ctlTimeSelection.Text)
+            End If
+        End If
     End Sub
 End Class

@@ -45,7 +45,11 @@ Public Class dlgAbstractEntry
     ''' <summary>Tells which image is shown and allows only the moves that lead to an image.</summary>
     Private Sub ctlImageViewer_ImageDisplayed(ByVal vobjSender As Object) Handles ctlImageViewer.ImageDisplayed
         With ctlImageViewer
-            ctlImageIndicator.Text = If(.mintIndex < 0, "No image", "Image " & (.mintIndex + 1) & " of " & .mobjImage_IDs.Count)
+            If .mintIndex < 0 Then
+                ctlImageIndicator.Text = "No image"
+            Else
+                ctlImageIndicator.Text = "Image " & (.mintIndex + 1) & " of " & .mobjImage_IDs.Count
+            End If
             ctlImagePrevious.Enabled = .mintIndex > 0
             ctlImageNext.Enabled = .mintIndex + 1 < .mobjImage_IDs.Count
         End With
@@ -101,7 +105,11 @@ Public Class ImageViewer
     ''' <summary>Shows the image at vintIndex in mobjImage_IDs; outside the list, no image.</summary>
     Public Sub DisplayImage(ByVal vintIndex As Integer)
         Dim lobjOld As Image = Image
-        mintIndex = If(vintIndex >= 0 AndAlso vintIndex < mobjImage_IDs.Count, vintIndex, -1)
+        If vintIndex >= 0 AndAlso vintIndex < mobjImage_IDs.Count Then
+            mintIndex = vintIndex
+        Else
+            mintIndex = -1
+        End If
         Image = Nothing
         Title = ""
         If mintIndex >= 0 Then

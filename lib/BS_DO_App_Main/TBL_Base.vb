@@ -25,7 +25,12 @@ Public MustInherit Class TBL_Base(Of TDataSet As {DataSet, New})
         Dim lstrWhere As String = ""
         For lintIndex As Integer = 0 To vastrColumns.Length - 1
             If vaobjValues(lintIndex) IsNot Nothing AndAlso Not IsDBNull(vaobjValues(lintIndex)) Then
-                lstrWhere &= If(lstrWhere.Length = 0, " WHERE ", " AND ") & vastrColumns(lintIndex) & " = @W" & lintIndex
+                If lstrWhere.Length = 0 Then
+                    lstrWhere &= " WHERE "
+                Else
+                    lstrWhere &= " AND "
+                End If
+                lstrWhere &= vastrColumns(lintIndex) & " = @W" & lintIndex
                 lobjDatabase.AddParameter(lobjCommand, "@W" & lintIndex, vaobjValues(lintIndex))
             End If
         Next

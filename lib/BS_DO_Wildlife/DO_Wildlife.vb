@@ -24,9 +24,23 @@ Public Class DO_Wildlife
         Dim lobjDatabase As BS_COMM_CO.Database = mobjConnection.Database
         Dim lobjCommand As IDbCommand = SearchCommand("SELECT I.ENTRY_ID, I.IMAGE_ID, I.ORIG_FILENAME, IFNULL(I.IMAGE_THUMBNAIL, 0) AS IMAGE_THUMBNAIL, IFNULL(I.IMAGE_ORIGINAL, 0) AS IMAGE_ORIGINAL", _
             vobjJOURNAL_ID, vobjAGE, vobjANTLERSCORE_MAX, vobjANTLERSCORE_MIN, vobjDateStart, vobjDateEnd, vobjTypeEntry, vobjLOCATION_ID, vobjPERSON_ID, vobjPERSON_JOURNAL_ID, vobjPROPERTY_ID, vobjPROPERTY_JOURNAL_ID, vobjSEX, vobjTRACKINGNO_ID, vobjTRACKINGNO_JOURNAL_ID)
-        Dim lstrBeyond As String = If(vbolReverseOrderBy, "<", ">")
-        lobjCommand.CommandText &= String.Format(" AND (I.ENTRY_ID {0} @ENTRY_ID OR (I.ENTRY_ID = @ENTRY_ID AND I.IMAGE_ID {0}{1} @IMAGE_ID))", lstrBeyond, If(vbolIncludeRec, "=", "")) & _
-            " GROUP BY I.ENTRY_ID, I.IMAGE_ID ORDER BY I.ENTRY_ID" & If(vbolReverseOrderBy, " DESC", "") & ", I.IMAGE_ID" & If(vbolReverseOrderBy, " DESC", "") & " LIMIT @COUNT"
+        Dim lstrBeyond As String
+        Dim lstrDescending As String
+        If vbolReverseOrderBy Then
+            lstrBeyond = "<"
+            lstrDescending = " DESC"
+        Else
+            lstrBeyond = ">"
+            lstrDescending = ""
+        End If
+        Dim lstrOrEqual As String
+        If vbolIncludeRec Then
+            lstrOrEqual = "="
+        Else
+            lstrOrEqual = ""
+        End If
+        lobjCommand.CommandText &= String.Format(" AND (I.ENTRY_ID {0} @ENTRY_ID OR (I.ENTRY_ID = @ENTRY_ID AND I.IMAGE_ID {0}{1} @IMAGE_ID))", lstrBeyond, lstrOrEqual) & _
+            " GROUP BY I.ENTRY_ID, I.IMAGE_ID ORDER BY I.ENTRY_ID" & lstrDescending & ", I.IMAGE_ID" & lstrDescending & " LIMIT @COUNT"
         lobjDatabase.AddParameter(lobjCommand, "@ENTRY_ID", vobjENTRY_ID)
         lobjDatabase.AddParameter(lobjCommand, "@IMAGE_ID", vobjIMAGE_ID)
         lobjDatabase.AddParameter(lobjCommand, "@COUNT", vintCOUNT)
