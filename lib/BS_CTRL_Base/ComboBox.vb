@@ -57,13 +57,8 @@ Public Class ComboBox
     End Function
 
     Public Function HasValueChanged() As Boolean
-        Dim lstrOriginal As String
-        If ValueOriginal Is Nothing Then
-            lstrOriginal = ""
-        Else
-            lstrOriginal = ValueOriginal.ToString
-        End If
-        Return Text <> lstrOriginal
+        If ValueOriginal Is Nothing Then Return Text <> ""
+        Return Text <> ValueOriginal.ToString
     End Function
 
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)

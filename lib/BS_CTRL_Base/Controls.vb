@@ -190,12 +190,7 @@ Public Class TextBox
     End Sub
 
     Public Function HasValueChanged() As Boolean
-        Dim lstrOriginal As String
-        If ValueOriginal Is Nothing Then
-            lstrOriginal = ""
-        Else
-            lstrOriginal = ValueOriginal.ToString
-        End If
-        Return Text <> lstrOriginal
+        If ValueOriginal Is Nothing Then Return Text <> ""
+        Return Text <> ValueOriginal.ToString
     End Function
 End Class
