@@ -126,7 +126,7 @@ Public Class mdpMainDD
                 Dim lngImage_Total As Long
                 lngImage_Total = Me.GetImages_Count(Me.mintJournal_ID)
 
-                ' With a zero count every box is emptied and the album shows no images.
+                ' With a zero count the boxes are built again, empty, and the album shows no images.
                 If lngImage_Total > 0 Then
                     Dim i As Integer = 0
                     Dim ii As Integer = 0
@@ -245,16 +245,7 @@ Public Class mdpMainDD
                         Call System.Windows.Forms.Application.DoEvents()
                     Next
                 Else
-                    For Each objControl As Control In Me.Controls
-                        If objControl.GetType.FullName.ToUpper = "BS_CTRL_BASE.PICTUREBOX" Then
-                            CType(objControl, BS_CTRL_Base.PictureBox).Values.Clear()
-                            If Not (CType(objControl, System.Windows.Forms.PictureBox).Image Is Nothing) Then
-                                CType(objControl, System.Windows.Forms.PictureBox).Image.Dispose()
-                                CType(objControl, System.Windows.Forms.PictureBox).Image = Nothing
-                            End If
-                            CType(objControl, BS_CTRL_Base.PictureBox).Title = ""
-                        End If
-                    Next
+                    Call Me.CreatePictureControls(Me.mintControl_Total)
                     mintImage_Total = 0
                     mintPage_No = 0
                 End If
