@@ -138,6 +138,7 @@ Public Class MenuBar_Forms
 
             ' Show the form viewer.
             dlgFormViewer.ShowDialog(mobjParentForm)
+            dlgFormViewer.Dispose()
 
         Catch exc As Exception
             ' Visible is false once the normal-path Close has run, so this only closes the

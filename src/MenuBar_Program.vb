@@ -523,6 +523,7 @@ Public Class MenuBar_Program
                 Dim objRowCodeTypeJournal As DS_CODE_TYPEJOURNAL.CODE_TYPEJOURNALRow
                 Dim objForm_Properties As BS_CTRL_Base.Form
 
+                objTblCodeTypeJournal.Populate(intTypeJournal_ID)
                 objRowCodeTypeJournal = objTblCodeTypeJournal.DataSet.CODE_TYPEJOURNAL.Rows(0)
                 objForm_Properties = Window_ShowExternal(Trim(objRowCodeTypeJournal.CODE_DESC), Trim(objRowCodeTypeJournal.CODE_FILENAME), Trim(objRowCodeTypeJournal.CODE_NAMESPACE) & ".dlgProperties")
                 objForm_Properties.Values.Add(Nothing)

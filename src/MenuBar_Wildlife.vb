@@ -168,6 +168,7 @@ Public Class MenuBar_Wildlife
             ' With this set, double-clicking a list row opens that entry for editing.
             vcdoDirLocation.mbolListView_DoubleClick_OpenEdit = True
             vcdoDirLocation.ShowDialog(mobjParentForm)
+            vcdoDirLocation.Dispose()
         Catch vobjException As Exception
             mobjApp.HandleError(vobjException, mobjParentForm)
         Finally
@@ -181,6 +182,7 @@ Public Class MenuBar_Wildlife
             vcdoDirPerson.Values.Add(mintJournal_ID)
             vcdoDirPerson.mbolListView_DoubleClick_OpenEdit = True
             vcdoDirPerson.ShowDialog(mobjParentForm)
+            vcdoDirPerson.Dispose()
         Catch vobjException As Exception
             mobjApp.HandleError(vobjException, mobjParentForm)
         Finally
@@ -194,6 +196,7 @@ Public Class MenuBar_Wildlife
             vcdoDirProperty.Values.Add(mintJournal_ID)
             vcdoDirProperty.mbolListView_DoubleClick_OpenEdit = True
             vcdoDirProperty.ShowDialog(mobjParentForm)
+            vcdoDirProperty.Dispose()
         Catch vobjException As Exception
             mobjApp.HandleError(vobjException, mobjParentForm)
         Finally
@@ -207,6 +210,7 @@ Public Class MenuBar_Wildlife
             vcdoDirTaskType.Values.Add(mintJournal_ID)
             vcdoDirTaskType.mbolListView_DoubleClick_OpenEdit = True
             vcdoDirTaskType.ShowDialog(mobjParentForm)
+            vcdoDirTaskType.Dispose()
         Catch vobjException As Exception
             mobjApp.HandleError(vobjException, mobjParentForm)
         Finally
@@ -222,6 +226,7 @@ Public Class MenuBar_Wildlife
             ' Tracking numbers is the only directory opened with type selection turned on.
             vcdoDirTrackingNos.mbolTypeSelect = True
             vcdoDirTrackingNos.ShowDialog(mobjParentForm)
+            vcdoDirTrackingNos.Dispose()
         Catch vobjException As Exception
             mobjApp.HandleError(vobjException, mobjParentForm)
         Finally
@@ -235,6 +240,7 @@ Public Class MenuBar_Wildlife
             vcdoDirWildlifeType.Values.Add(mintJournal_ID)
             vcdoDirWildlifeType.mbolListView_DoubleClick_OpenEdit = True
             vcdoDirWildlifeType.ShowDialog(mobjParentForm)
+            vcdoDirWildlifeType.Dispose()
         Catch vobjException As Exception
             mobjApp.HandleError(vobjException, mobjParentForm)
         Finally
@@ -250,6 +256,7 @@ Public Class MenuBar_Wildlife
             vcdoDirReports.mintJOURNAL_ID = mintJournal_ID
             vcdoDirReports.Values.Add(mintJournal_ID)
             vcdoDirReports.ShowDialog(mobjParentForm)
+            vcdoDirReports.Dispose()
         Catch vobjException As Exception
             mobjApp.HandleError(vobjException, mobjParentForm)
         Finally

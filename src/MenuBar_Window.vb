@@ -98,9 +98,9 @@ Public Class MenuBar_Window
                     ' Set all the other windows.
                     mctlForm.Left = (mintIntegerPosition - mintArrangePosition) * 12
                     mctlForm.Top = (mintIntegerPosition - mintArrangePosition) * 12
-                    ' Each cascaded child is sent back so the active child, brought forward
-                    ' afterwards, covers them all.
-                    mctlForm.SendToBack()
+                    ' Each cascaded child goes in just behind the active child, which stays on top,
+                    ' so it lies over the ones cascaded before it and hides none of their title bars.
+                    mctlForm.Parent.Controls.SetChildIndex(mctlForm, 1)
                 Else
                     ' I did find an active window so I will move my arrange position by 1.
                     mintArrangePosition = 1

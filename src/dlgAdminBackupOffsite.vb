@@ -319,6 +319,7 @@ Public Class dlgAdminBackupOffsite
                     lobjCompression.FTPUpload(lstrFileName_ZIP, False)
                     lobjCompression = Nothing
                     lfrmProgIndForm.Close()
+                    lblnReturnValue = True
                     Try
                         System.IO.File.Delete(lstrFileName_ZIP)
                     Catch
@@ -332,7 +333,8 @@ Public Class dlgAdminBackupOffsite
             If lfrmProgIndForm.Visible Then
                 lfrmProgIndForm.Close()
             End If
-            BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, BS_BO_App_Main.Global.mobjApp.mobjFormMain)
+            ' The OK button reports the error: a name that cannot be resolved as a missing connection.
+            Throw
         Finally
             ProcessBackup = lblnReturnValue
         End Try

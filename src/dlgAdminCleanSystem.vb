@@ -168,11 +168,11 @@ Public Class dlgAdminCleanSystem
 
         Catch ex As Exception
             ' Any failure stops the remaining folders, and the progress window is closed before
-            ' the error is shown.
+            ' the error goes to the OK button, which reports it and leaves the result Cancel.
             If dlgProgress.Visible Then
                 dlgProgress.Close()
             End If
-            mobjApp.HandleError(ex, mobjApp.mobjFormMain)
+            Throw
         Finally
             ProcessCleanUp = blnFalse
         End Try

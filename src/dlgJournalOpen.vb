@@ -385,6 +385,12 @@ Public Class dlgJournalOpen
 
         Catch loError As Exception
 
+            ' The progress window is TopMost, so it is closed first or it would sit over the error
+            ' report.
+            If ldlgProgress.Visible Then
+                ldlgProgress.Close()
+            End If
+
             mobjApp.HandleError(loError, Me)
 
         Finally

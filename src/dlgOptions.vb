@@ -249,6 +249,7 @@ Public Class dlgOptions : Inherits FormDialog
             lobjStreamImage.Read(lbytBlog, 0, lobjStreamImage.Length)
             ' The stream is left open because a Bitmap built from a stream needs it for the
             ' bitmap's lifetime. The re-read JPEG thumbnail is what gets shown and stored.
+            lobjBitmap.Dispose()
             lobjBitmap = New Bitmap(lobjStreamImage)
             ctlReportLogo.Image = lobjBitmap
 

@@ -252,6 +252,7 @@ Public Class mdpMain
 
 			If StartModule.IsApplicationOpen Then
 				Me.Close()
+				Exit Sub
 
 			End If
 

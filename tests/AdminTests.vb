@@ -115,6 +115,23 @@ Public Class AdminTests
         Assert.Equal(New String() {"dlgAdminCleanSystem: RenroVex Technologies Clean System", "MessageBoxForm: The temporary, error, export and profile files of RenroVex were cleaned up."}, lobjShown)
         Assert.Equal(New String() {"ERRORS/new.txt", "Export/new.exp"}, lastrFiles.Where(Function(f) IO.File.Exists(IO.Path.Combine(Install.DirLocal, f))).ToArray)
         Assert.Empty(Application.OpenForms.OfType(Of BS_COMM_DIALOGS.DlgProgressIndicator))
+
+        ' A temp image that cannot be deleted (immutable): the error is reported once and the dialog ends as Cancel.
+        Dim lstrLocked As String = IO.Path.Combine(Install.DirLocal, "TEMP", "locked.jpeg")
+        IO.File.WriteAllText(lstrLocked, "")
+        Try
+            Chattr("+i", lstrLocked)
+            Dim lfrmClean As Form = Nothing
+            lobjShown = Click("&Clean System", Nothing, Sub(f)
+                                                          lfrmClean = f
+                                                          CType(f, dlgAdminCleanSystem).ctlBTN_Ok.PerformClick()
+                                                      End Sub)
+            Assert.Equal(2, lobjShown.Count)
+            Assert.EndsWith("Access to the path '" & lstrLocked & "' is denied.", lobjShown(1))
+            Assert.Equal(DialogResult.Cancel, lfrmClean.DialogResult)
+        Finally
+            Chattr("-i", lstrLocked)
+        End Try
         IO.Directory.Delete(IO.Path.Combine(Install.DirLocal, "TEMP"), True)
     End Sub
 
@@ -144,6 +161,10 @@ Public Class AdminTests
             Return lobjDialogs.Shown.Where(Function(s) Not s.StartsWith("DialogForm: ")).ToList
         End Using
     End Function
+
+    Private Shared Sub Chattr(ByVal vstrFlag As String, ByVal vstrFile As String)
+        Process.Start(New ProcessStartInfo("chattr", vstrFlag & " """ & vstrFile & """") With {.UseShellExecute = False}).WaitForExit()
+    End Sub
 
     ''' <summary>A zip file in the test's folder holding the entries given as name, content (text or bytes) pairs.</summary>
     Private Function WriteZip(ByVal vstrName As String, ByVal ParamArray vaobjEntries() As Object) As String

@@ -83,6 +83,21 @@ Public Class JournalTests
         Assert.Equal("North Woods", mfrmMain.MdiChildren(0).Text)
         Assert.True(Item("&Program", "&Open Journal").Enabled)
         Assert.Equal("&Journal", mfrmMain.ctlMainMenu.MenuItems(3).Text)
+
+        ' The windows come from the chosen type's assembly and namespace, here one that has none.
+        Install.Execute("INSERT INTO CODE_TYPEJOURNAL VALUES (3, 'Elk', 'Elk Journal', 'BS_CO_Wildlife_Deer.dll', 'BS_CO_Wildlife_Elk')")
+        Using lobjDialogs As New Dialogs(Function(f)
+                                             If TypeOf f Is dlgJournalNew Then
+                                                 Dim lfrmNew As dlgJournalNew = CType(f, dlgJournalNew)
+                                                 lfrmNew.ctlJournalType.SelectedIndex = lfrmNew.ctlJournalType.FindStringExact("Elk Journal")
+                                                 lfrmNew.ctlOK.PerformClick()
+                                             End If
+                                             Return TypeOf f Is dlgJournalNew
+                                         End Function)
+            Item("&Program", "&New Journal").PerformClick()
+            Assert.Equal(2, lobjDialogs.Shown.Count)
+            Assert.EndsWith("Unable to instanciate the properties window for the 'Elk' journal.", lobjDialogs.Shown(1))
+        End Using
     End Sub
 
     <Fact>
@@ -93,6 +108,18 @@ Public Class JournalTests
         Assert.Equal("West", mfrmMain.ActiveMdiChild.Text)
         Assert.Equal({"dlgJournalOpen: Open Journal ..."}, OpenJournal("East"))
         Assert.Equal("JOURNAL:1,JOURNAL:2", Journals())
+        Assert.Equal("East", mfrmMain.ActiveMdiChild.Text)
+    End Sub
+
+    <Fact>
+    Public Sub AutoArrangeCascadesTheOtherWindowsEachOverTheOneAboveAndTheActiveOneOnTop()
+        Install.Execute("INSERT INTO APP_JOURNAL (JOURNAL_ID, NAME_OF_JOURNAL, TYPEJOURNAL_ID) VALUES (1, 'East', 1), (2, 'West', 1), (3, 'North', 1)")
+        For Each lstrName As String In New String() {"East", "West", "North", "East"}
+            OpenJournal(lstrName)
+        Next
+        Item("&Window", "&Auto Arrange Windows").PerformClick()
+        Dim lobjClient As MdiClient = mfrmMain.Controls.OfType(Of MdiClient).Single
+        Assert.Equal("East 36,North 12,West 0", String.Join(",", lobjClient.Controls.Cast(Of Form).Select(Function(o) o.Text & " " & o.Top)))
         Assert.Equal("East", mfrmMain.ActiveMdiChild.Text)
     End Sub
 
