@@ -238,6 +238,7 @@ Public Class dlgImageBulkLoader
                 ctlPropertyAndLocation.InfoClear()
                 ctlTrackingNo.InfoClear()
             End If
+            lfrmDialog.Dispose()
         Catch lobjException As System.Exception
             BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, mobjParentForm)
         Finally
@@ -389,7 +390,11 @@ Public Class dlgImageBulkLoader
 #Region "Events - ctlGotoImageNext"
     Private Sub ctlGotoImageNext_Click(ByVal vobjSender As Object, ByVal vobjE As System.EventArgs) Handles ctlGotoImageNext.Click
         Try
-            DisplayImage(mintIMAGE_INDEX + 1)
+            If mastrFileNames Is Nothing = False Then
+                If mintIMAGE_INDEX + 1 < mastrFileNames.GetLength(0) Then
+                    DisplayImage(mintIMAGE_INDEX + 1)
+                End If
+            End If
         Catch lobjException As System.Exception
             BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, Me)
         Finally
@@ -400,7 +405,9 @@ Public Class dlgImageBulkLoader
 #Region "Events - ctlGotoImagePrevious"
     Private Sub ctlGotoImagePrevious_Click(ByVal vobjSender As Object, ByVal vobjE As System.EventArgs) Handles ctlGotoImagePrevious.Click
         Try
-            DisplayImage(mintIMAGE_INDEX - 1)
+            If mintIMAGE_INDEX > 0 Then
+                DisplayImage(mintIMAGE_INDEX - 1)
+            End If
         Catch lobjException As System.Exception
             BS_BO_App_Main.Global.mobjApp.HandleError(lobjException, Me)
         Finally
@@ -434,10 +441,10 @@ Public Class dlgImageBulkLoader
 
     Private Sub ctlSetInformation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ctlSetInformation.Click
         Try
-            ' The folder check only warns. Unlocking the image panel depends on the four IDs
-            ' alone.
+            ' The image panel is unlocked only when the folder exists and the four IDs are set.
             If IO.Directory.Exists(ctlDir_Images.Text) = False Then
                 MsgBox("You must first specify the directory the images are in.")
+                Exit Sub
             End If
             If IsNumeric(ctlPropertyAndLocation.mobjJOURNAL_ID) And IsNumeric(ctlPropertyAndLocation.mobjLOCATION_ID) And IsNumeric(ctlPropertyAndLocation.mobjPROPERTY_ID) And IsNumeric(ctlPropertyAndLocation.mobjPROPERTY_JOURNAL_ID) Then
                 ctlImageInfo.Enabled = True
@@ -514,8 +521,10 @@ Public Class dlgImageBulkLoader
                 ' The index is set before loading, so navigation and saving follow it even when
                 ' the file cannot be decoded.
                 mintIMAGE_INDEX = vintIndex
+                Dim lobjImageShown As Image = ctlImageDisplay.Image
                 Try
-                    ' Image.FromFile keeps the file open for as long as the Image object lives.
+                    ' Image.FromFile keeps the file open for as long as the Image object lives, so
+                    ' the image shown before is disposed once another one is shown.
                     ctlImageDisplay.Image = Image.FromFile(mastrFileNames(vintIndex).ToString)
                 Catch lobjException As System.Exception
                     Dim lobjAssembly As System.Reflection.Assembly
@@ -533,6 +542,9 @@ Public Class dlgImageBulkLoader
                         End If
                     End If
                 End Try
+                If Not lobjImageShown Is Nothing And Not lobjImageShown Is ctlImageDisplay.Image Then
+                    lobjImageShown.Dispose()
+                End If
                 ctlImageDisplay.Update_ScrollBars()
             End If
         End If
@@ -729,13 +741,17 @@ Public Class dlgImageBulkLoader
 
         ' GetThumbnailImage is given a fixed 100 by 100 size, so the thumbnail is not kept at the
         ' photo's aspect ratio.
-        robjImage.GetThumbnailImage(100, 100, Nothing, Nothing).Save(ThumbData, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Dim lobjThumbnail As Image = robjImage.GetThumbnailImage(100, 100, Nothing, Nothing)
+        lobjThumbnail.Save(ThumbData, System.Drawing.Imaging.ImageFormat.Jpeg)
+        lobjThumbnail.Dispose()
         ReDim arrImage(ThumbData.Length - 1)
         ThumbData.Position = 0
         ThumbData.Read(arrImage, 0, ThumbData.Length)
 
-        ' The thumbnail bitmap is built from the JPEG bytes, so what gets stored is the re-decoded
-        ' JPEG. GDI+ needs ThumbData to stay open while this bitmap is in use.
+        ' The thumbnail bitmap is built from the JPEG bytes, read again from their start, so what
+        ' gets stored is the re-decoded JPEG. GDI+ needs ThumbData to stay open while this bitmap
+        ' is in use, so both are disposed only after the thumbnail is stored.
+        ThumbData.Position = 0
         imgThumbNail = New Bitmap(ThumbData)
 
         Dim lobjImage As Image = imgThumbNail
@@ -750,6 +766,8 @@ Public Class dlgImageBulkLoader
         lobjAppEntryJournalImagesThumbnail = New BS_DO_App_Main.TBL_APP_ENTRY_JOURNAL_IMAGES_THUMBNAIL
         robjIMAGE_THUMBNAIL = lobjAppEntryJournalImagesThumbnail.GetNextPrimaryKey()
         lobjAppEntryJournalImagesThumbnail.InsertUpdate(robjIMAGE_THUMBNAIL, lobjImage, True)
+        imgThumbNail.Dispose()
+        ThumbData.Dispose()
     End Sub
 
 
@@ -873,7 +891,7 @@ Public Class dlgImageBulkLoader
         ElseIf ctlAge.Text = Nothing Or Len(Trim(ctlAge.Text)) = 0 Then
             lstrMessage = "The age of the deer sighted must be entered."
             lctlError = ctlAge
-        ElseIf Len(IsNumeric(ctlAge.Text)) > 0 Then
+        ElseIf IsNumeric(ctlAge.Text) Then
             If ctlSex.Text.Trim.ToUpper = "FAWNS" And CInt(ctlAge.Text) > 1 Then
                 lstrMessage = "The age of a fawn can not be more than 1 year."
                 lctlError = ctlAge

@@ -271,13 +271,17 @@ Public Class dlgImageBulkLoader_DD
 
         ' GetThumbnailImage scales to exactly 100 by 100 pixels, so the aspect ratio is not kept.
         ' A 4000x3000 photo is squeezed to 100x100.
-        Call robjImage.GetThumbnailImage(100, 100, Nothing, Nothing).Save(objBuffer, Imaging.ImageFormat.Jpeg)
+        Dim tobjThumbNail As Image = robjImage.GetThumbnailImage(100, 100, Nothing, Nothing)
+        Call tobjThumbNail.Save(objBuffer, Imaging.ImageFormat.Jpeg)
+        Call tobjThumbNail.Dispose()
         ReDim tbytImageThumbNail(objBuffer.Length() - 1)
         objBuffer.Position = 0
         objBuffer.Read(tbytImageThumbNail, 0, objBuffer.Length)
 
         ' A Bitmap built from a stream needs that stream left open for as long as the Bitmap
-        ' lives, so objBuffer is not disposed here.
+        ' lives, so objBuffer is disposed only after the thumbnail is stored. The Bitmap is read
+        ' from the start of the stream.
+        objBuffer.Position = 0
         tobjImageThumbNail = New Bitmap(objBuffer)
 
         Dim objIO_IMAGE As New BS_DO_App_Main.TBL_APP_ENTRY_JOURNAL_IMAGES_ORIGINAL
@@ -289,6 +293,8 @@ Public Class dlgImageBulkLoader_DD
         Dim objIO_IMAGE_THUMBNAIL As New BS_DO_App_Main.TBL_APP_ENTRY_JOURNAL_IMAGES_THUMBNAIL
         robjIMAGE_THUMBNAIL = objIO_IMAGE_THUMBNAIL.GetNextPrimaryKey
         Call objIO_IMAGE_THUMBNAIL.InsertUpdate(robjIMAGE_THUMBNAIL, tobjImageThumbNail, True)
+        Call tobjImageThumbNail.Dispose()
+        Call objBuffer.Dispose()
 
     End Sub
 
@@ -387,7 +393,7 @@ Public Class dlgImageBulkLoader_DD
         ElseIf Me.ctlAge.Text = Nothing Or Len(Trim(Me.ctlAge.Text)) = 0 Then
             tstrError = "The age of the deer sighted must be entered."
             tobjErrorCtl = Me.ctlAge
-        ElseIf Len(IsNumeric(Me.ctlAge.Text)) > 0 Then
+        ElseIf IsNumeric(Me.ctlAge.Text) Then
             ' CInt rounds to the nearest even whole number. So "0.5" gives 0 and "1.0" gives 1,
             ' and both pass. "1.5" gives 2 and is rejected for fawns.
             If Me.ctlSex.Text.Trim.ToUpper = "FAWNS" And CInt(Me.ctlAge.Text) > 1 Then
@@ -573,9 +579,12 @@ Public Class dlgImageBulkLoader_DD
     End Sub
 
     Private Sub ctlEnterDone_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlEnterDone.Click
+        Dim tintEntry_ID As Integer = mintEntry_ID
+        Dim tobjEntryDate As Object = mobjEntryDate
         Try
             ' All rows for one image are written in a single "ENTRY" transaction. Any failure
-            ' rolls every row back, and the index only advances after the commit.
+            ' rolls every row back, the entry the save found stays the current one, and the index
+            ' only advances after the commit.
             mobjConnection.Database.TransactionBegin("ENTRY")
 
             Call Me.InfoSave(Me)
@@ -591,12 +600,16 @@ Public Class dlgImageBulkLoader_DD
 
         Catch ex As Exception
             Call mobjConnection.Database.TransactionRollback("ENTRY")
+            mintEntry_ID = tintEntry_ID
+            mobjEntryDate = tobjEntryDate
             Call mobjApp.HandleError(ex, Me)
         Finally
         End Try
     End Sub
 
     Public Sub ctlEnterNew_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlEnterNew.Click
+        Dim tintEntry_ID As Integer = mintEntry_ID
+        Dim tobjEntryDate As Object = mobjEntryDate
 
         Try
 
@@ -618,6 +631,8 @@ Public Class dlgImageBulkLoader_DD
 
         Catch ex As Exception
             Call mobjConnection.Database.TransactionRollback("ENTRY")
+            mintEntry_ID = tintEntry_ID
+            mobjEntryDate = tobjEntryDate
             Call mobjApp.HandleError(ex, Me)
         Finally
         End Try
@@ -652,7 +667,11 @@ Public Class dlgImageBulkLoader_DD
 
     Private Sub ctlGotoImageNext_Click(ByVal vobjSender As Object, ByVal vobjE As System.EventArgs) Handles ctlGotoImageNext.Click
         Try
-            Call Me.DisplayImage(mintIMAGE_INDEX + 1)
+            If Not mastrFileNames Is Nothing Then
+                If mintIMAGE_INDEX + 1 < mastrFileNames.GetLength(0) Then
+                    Call Me.DisplayImage(mintIMAGE_INDEX + 1)
+                End If
+            End If
         Catch ex As Exception
             Call mobjApp.HandleError(ex, Me)
         Finally
@@ -661,7 +680,9 @@ Public Class dlgImageBulkLoader_DD
 
     Private Sub ctlGotoImagePrevious_Click(ByVal vobjSender As Object, ByVal vobjE As System.EventArgs) Handles ctlGotoImagePrevious.Click
         Try
-            Call Me.DisplayImage(mintIMAGE_INDEX - 1)
+            If mintIMAGE_INDEX > 0 Then
+                Call Me.DisplayImage(mintIMAGE_INDEX - 1)
+            End If
         Catch ex As Exception
             Call mobjApp.HandleError(ex, Me)
         Finally
@@ -716,8 +737,10 @@ Public Class dlgImageBulkLoader_DD
                 ' The index is stored before loading, so it follows the requested position even
                 ' when the load fails.
                 mintIMAGE_INDEX = vintIndex
+                Dim tobjImageShown As Image = Me.ctlImageDisplay.Image
                 Try
-                    ' Image.FromFile keeps the file locked while the Image is in use.
+                    ' Image.FromFile keeps the file locked while the Image is in use, so the image
+                    ' shown before is disposed once another one is shown.
                     Me.ctlImageDisplay.Image = System.Drawing.Image.FromFile(mastrFileNames(vintIndex).ToString)
                 Catch
                     Dim tobjCallingAsm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
@@ -732,6 +755,9 @@ Public Class dlgImageBulkLoader_DD
                         End If
                     End If
                 End Try
+                If Not tobjImageShown Is Nothing And Not tobjImageShown Is Me.ctlImageDisplay.Image Then
+                    Call tobjImageShown.Dispose()
+                End If
 
                 Call Me.ctlImageDisplay.Update_ScrollBars()
 

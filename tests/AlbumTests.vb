@@ -142,13 +142,16 @@ Public Class AlbumTests
                                                                                      For Each lstrButton As String In New String() {"ctlBtn_DirImages", "ctlSetInformation"}
                                                                                          CType(lfrmLoader.Controls.Find(lstrButton, True)(0), Button).PerformClick()
                                                                                      Next
-                                                                                     For Each lstrEntry As String In New String() {"|Bucks|2.5|120", "2|Bucks|2.5|120", "3|Does|3.5|", "1|Quality Bucks|4.5|150"}
+                                                                                     ' The first save of the day fails at its totals row and is made again.
+                                                                                     For Each lstrEntry As String In New String() {"|Bucks|2.5|120", "2|Bucks|2.5|120|away", "2|Bucks|2.5|120", "3|Does|3.5|", "1|Quality Bucks|4.5|150"}
                                                                                          Dim lastrEntry() As String = lstrEntry.Split("|"c)
                                                                                          lfrmLoader.ctlNumberObserved.Text = lastrEntry(0)
                                                                                          lfrmLoader.ctlSex.SelectedIndex = lfrmLoader.ctlSex.FindStringExact(lastrEntry(1))
                                                                                          lfrmLoader.ctlAge.Text = lastrEntry(2)
                                                                                          lfrmLoader.ctlAntler_BooneCrokett.Text = lastrEntry(3)
+                                                                                         If lastrEntry.Length > 4 Then Install.Execute("ALTER TABLE APP_ENTRY_WILDLIFE_DEER__TOTALS RENAME TO TOTALS_AWAY")
                                                                                          lfrmLoader.ctlEnterDone.PerformClick()
+                                                                                         If lastrEntry.Length > 4 Then Install.Execute("ALTER TABLE TOTALS_AWAY RENAME TO APP_ENTRY_WILDLIFE_DEER__TOTALS")
                                                                                      Next
                                                                                      lfrmLoader.ctlClose.PerformClick()
                                                                                  End Sub))
@@ -160,7 +163,8 @@ Public Class AlbumTests
             mfrmAlbum.ctlBTN_LoadImages.PerformClick()
             lobjShown = lobjDialogs.Shown
         End Using
-        Assert.Equal({"dlgImageBulkLoader_DD: Image Quick Loader - Deer Observations", "DialogForm: Browse For Folder", "MessageBoxForm: The total number of deer sighted must be entered."}, lobjShown)
+        Assert.Equal({"dlgImageBulkLoader_DD: Image Quick Loader - Deer Observations", "DialogForm: Browse For Folder", "MessageBoxForm: The total number of deer sighted must be entered.", "MessageBoxForm: An error occurred:"}, _
+                     lobjShown.Select(Function(o) o.Split(ChrW(10))(0)))
         Assert.Equal(String.Join(",", lastrFiles), Shown())
         Assert.Equal("1|2021-10-05|" & lastrFiles(0) & "|B;1|2021-10-05|" & lastrFiles(1) & "|D;2|2021-10-06|" & lastrFiles(2) & "|B", Install.Scalar( _
             "SELECT GROUP_CONCAT(e.ENTRY_ID || '|' || e.ENTRY_DATE || '|' || i.ORIG_FILENAME || '|' || o.GENDER, ';') FROM APP_ENTRY_JOURNAL e JOIN APP_ENTRY_JOURNAL_IMAGES i USING (JOURNAL_ID, ENTRY_ID) " & _

@@ -230,7 +230,7 @@ Public Class ImageLoaderTests
         Assert.Equal(lobjExpected, lobjSeen)
         Assert.Equal({"Image 1 of 3", "Image 3 of 3", "Image 2 of 3", "Image 1 of 3", "Image 2 of 3"}, lobjSeen.Take(5).Select(Function(o) o.Substring(0, 12)))
         Assert.Equal({"dlgImageBulkLoader: Image Quick Loader - Deer Observations", "MessageBoxForm: You must first specify the directory the images are in.", _
-                      "MessageBoxForm: You must first specify the Journal, Property, and Location Information.", "DialogForm: Browse For Folder", "dlgJournalOpen: Open Journal ...", _
+                      "DialogForm: Browse For Folder", "dlgJournalOpen: Open Journal ...", _
                       "MessageBoxForm: You must first specify the Journal, Property, and Location Information."}, lobjShown)
         ' Closed from its title bar, the loader opens no journal.
         Assert.Equal("", Journals())
