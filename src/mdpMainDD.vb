@@ -57,6 +57,8 @@ Public Class mdpMainDD
     ' Used for resizing the picture boxes on the form
     '------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------
     Protected mintControl_Total As Integer = 20
+    ' The number of boxes wanted on each page; CreatePictureControls caps it by what fits.
+    Private Const mintControl_PerPage As Integer = 20
     Public mobjStandardMenuBar As BS_CO_Standard.MenuBar
     ''' <summary>
     ''' Set in CreatePictureControls to the first box of the left grid and the last box of the right
@@ -131,8 +133,8 @@ Public Class mdpMainDD
                     Dim i As Integer = 0
                     Dim ii As Integer = 0
                     ' From here on mintControl_Total is the number of boxes on both pages, for
-                    ' example 30 for two 3 x 5 grids. It becomes the spread size used by paging,
-                    ' Update_Control and the next CreatePictureControls call.
+                    ' example 30 for two 3 x 5 grids. It becomes the spread size used by paging
+                    ' and Update_Control.
                     mintControl_Total = 0
                     If mintPage_No = -1 Then mintPage_No = 0
 
@@ -200,8 +202,10 @@ Public Class mdpMainDD
 
                             If Not (objImage Is Nothing) Then
                                 ' Scaled to the box's exact width and height, so the aspect ratio
-                                ' is not kept.
+                                ' is not kept. The decoded bitmap is released once scaled.
+                                Dim objSource As System.Drawing.Image = objImage
                                 objImage = objImage.GetThumbnailImage(objPictureBox.Width, objPictureBox.Height, Nothing, Nothing)
+                                Call objSource.Dispose()
                             ElseIf Not (vstrFilename Is Nothing) Then
                                 Dim oAssem As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
                                 Dim stm As System.IO.Stream = oAssem.GetManifestResourceStream("App_Main.NoImageAvailable.bmp")
@@ -245,7 +249,7 @@ Public Class mdpMainDD
                         Call System.Windows.Forms.Application.DoEvents()
                     Next
                 Else
-                    Call Me.CreatePictureControls(Me.mintControl_Total)
+                    Call Me.CreatePictureControls(mintControl_PerPage)
                     mintImage_Total = 0
                     mintPage_No = 0
                 End If
@@ -418,8 +422,8 @@ Public Class mdpMainDD
     Private Sub ctlPageNext_Click(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlPageNext.Click
         Try
             ' mbolRefreshOnly False makes DataSetOfImages anchor on the last box instead of
-            ' reloading from the first. Finally sets it back, so later refreshes (resize, closing
-            ' an entry) reload in place.
+            ' reloading from the first. Finally sets it back, so later refreshes (closing an entry)
+            ' reload in place.
             Me.mintPage_No = Me.mintPage_No + 1
             Me.mbolReverseOrderBy = False
             Me.mbolRefreshOnly = False
@@ -486,7 +490,7 @@ Public Class mdpMainDD
             '-----------------------------------------------------
             ' Create Picture Box Controls
             '-----------------------------------------------------
-            Call Me.CreatePictureControls(Me.mintControl_Total)
+            Call Me.CreatePictureControls(mintControl_PerPage)
             ' CreatePictureControls above must come first, because DataSetOfImages reads the first
             ' and last boxes it captures.
             Call Me.InfoRefresh(Me)
@@ -513,10 +517,11 @@ Public Class mdpMainDD
             .Left = (Me.Width / 2)
         End With
 
-        ' Every resize rebuilds all boxes and reloads the spread from its first box, because
-        ' mbolRefreshOnly is True outside the paging clicks.
+        ' Every resize rebuilds all boxes, which come back empty, and reloads the album from its
+        ' first spread, since the spread size may have changed.
         If Me.mintControl_Total > -1 Then
-            Call Me.CreatePictureControls(Me.mintControl_Total)
+            Call Me.CreatePictureControls(mintControl_PerPage)
+            Me.mintPage_No = -1
             Call Me.InfoRefresh(Me)
         End If
 
@@ -631,8 +636,7 @@ Public Class mdpMainDD
     ''' 87-pixel binder: the row area is 640 - 20 - 80 = 540 and the column area is CInt(400 - 43.5)
     ''' - 25 - 2 = 329, so at most 3 x 5 = 15 cells fit. Asking for 20 gives 15, then columns =
     ''' Fix(Sqrt(15)) = 3 and rows = Fix(15 / 3) = 5, with each box 109 x 108. The same grid is
-    ''' placed on both sides of the binder, 30 boxes in all. Later calls pass mintControl_Total, the
-    ''' count for both pages, and the cap brings it back to one grid's worth.
+    ''' placed on both sides of the binder, 30 boxes in all. Every call asks for mintControl_PerPage.
     ''' </summary>
     Private Sub CreatePictureControls(ByVal vintTotal As Integer)
 
@@ -649,8 +653,9 @@ Public Class mdpMainDD
 
         Dim intPictureBoxTotal As Integer = intNumberOfColumns * intNumberOfRows
 
-        ' The window must fit at least one cell. With zero cells the column count below is zero,
-        ' and converting 0 / 0 (NaN) to Decimal throws.
+        ' The window must fit at least one cell. With zero cells the column count below would be
+        ' zero, and converting 0 / 0 (NaN) to Decimal throws, so the boxes are kept as they are.
+        If intPictureBoxTotal < 1 Then Exit Sub
         If intPictureBoxTotal < vintTotal Then
             vintTotal = intPictureBoxTotal
         End If
@@ -853,7 +858,11 @@ Public Class mdpMainDD
         ' ctlBinder is a plain PictureBox and is kept.
         For i = Me.Controls.Count - 1 To 0 Step -1
             If TypeOf Me.Controls(i) Is BS_CTRL_Base.PictureBox Then
+                Dim objPictureBox As BS_CTRL_Base.PictureBox = Me.Controls(i)
                 Call Me.Controls.RemoveAt(i)
+                ' A removed box and its image are released here; nothing else refers to them.
+                If Not (objPictureBox.Image Is Nothing) Then Call objPictureBox.Image.Dispose()
+                Call objPictureBox.Dispose()
             End If
         Next i
     End Sub
@@ -905,6 +914,8 @@ Public Class mdpMainDD
             Dim objRow As BS_DO_App_Main.DS_CODE_TYPEENTRY.CODE_TYPEENTRYRow
             objRow = CType(CType(objTypeEntry.DataSet, BS_DO_App_Main.DS_CODE_TYPEENTRY).CODE_TYPEENTRY.Rows(0), BS_DO_App_Main.DS_CODE_TYPEENTRY.CODE_TYPEENTRYRow)
             objEntry = DirectCast(Me.External_ShowEntry(objRow.CODE_DESC.Trim(), objRow.CODE_FILENAME.Trim(), objRow.CODE_NAMESPACE.Trim(), vobjEntry_Date, vintEntry_ID, vobjEntry_SEQ, vintImage_ID), BS_CTRL_Base.Form)
+            ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
+            Call objEntry.Dispose()
         Else
             Throw (New Exception("The program was unable to obtain the information needed to determine the type of entry to display."))
         End If
@@ -987,10 +998,11 @@ Public Class mdpMainDD
     End Function
 
     ''' <summary>
-    ''' Enables paging and writes both page labels. Worked example with 30 boxes per spread and 45
-    ''' images: on page 0, Previous is off, Next is on (30 &lt; 45), and the labels read "Page 001
-    ''' of 003" and "Page 002 of 003". On page 1, Next is off (60 &lt; 45 is false), and the labels
-    ''' read "Page 002 of 003" and "Page 003 of 003".
+    ''' Enables paging and writes both page labels, one page being one grid (half the spread).
+    ''' Worked example with 30 boxes per spread and 45 images: on spread 0, Previous is off, Next is
+    ''' on (30 &lt; 45), and the labels read "Page 001 of 003" and "Page 002 of 003". On spread 1,
+    ''' Next is off (60 &lt; 45 is false), the left label reads "Page 003 of 003" and the right one
+    ''' is blank.
     ''' </summary>
     Protected Overridable Sub Update_Control()
 
@@ -1009,11 +1021,10 @@ Public Class mdpMainDD
         Me.ctlPageNext.Enabled = bolEnableButton
 
 
-        ' Reduces to mintPage_No + 1 whenever mintControl_Total is above 0.
-        Dim intPageNumberCurrent As Integer = (Math.Ceiling((Me.mintPage_No * Me.mintControl_Total) / Me.mintControl_Total)) + 1
-        ' Rounded up to whole spreads, then 1 is added: 45 images at 30 per spread gives 2 + 1 =
-        ' 3.
-        Dim intPageNumbers As Integer = Math.Ceiling(CType(Me.mintImage_Total, Double) / CType(Me.mintControl_Total, Double)) + 1
+        ' Reduces to (mintPage_No * 2) + 1, the left page, whenever mintControl_Total is above 0.
+        Dim intPageNumberCurrent As Integer = (Math.Ceiling((Me.mintPage_No * Me.mintControl_Total) / (Me.mintControl_Total / 2))) + 1
+        ' Rounded up to whole pages, at least 1: 45 images at 15 per page gives 3.
+        Dim intPageNumbers As Integer = Math.Max(Math.Ceiling(CType(Me.mintImage_Total, Double) / (Me.mintControl_Total / 2)), 1)
 
 
         Me.ctlLabel1.Text = "Page " & intPageNumberCurrent.ToString("000") & " of " & intPageNumbers.ToString("000")
@@ -1100,6 +1111,7 @@ Public Class mdpMainDD
             '-----------------------------------------------------
             If StartModule.IsApplicationOpen() Then
                 Call Me.Close()
+                Exit Sub
             End If
 
             '----------------------------------------------------------------------------

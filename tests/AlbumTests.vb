@@ -30,6 +30,9 @@ Public Class AlbumGridTests
             Assert.Equal({20, 20, 20, 128, 128}, lobjBoxes.Take(5).Select(Function(o) o.Top))
             Assert.Equal({lintRight, lintRight + 109, lintRight + 218}, lobjBoxes.Skip(15).Take(3).Select(Function(o) o.Left))
             Assert.Equal(452, lobjBoxes.Last.Top)
+            ' Too low for a row of cells: the boxes stay as they were.
+            lfrmAlbum.Size = New Size(800, 150)
+            Assert.Equal(lobjBoxes, lfrmAlbum.Controls.OfType(Of BS_CTRL_Base.PictureBox))
         End Using
     End Sub
 End Class
@@ -104,7 +107,7 @@ Public Class AlbumTests
         Assert.Equal("Page 001 of 003|Page 002 of 003 >", Labels())
         mfrmAlbum.ctlPageNext.PerformClick()
         Assert.Equal(String.Join(",", Enumerable.Range(31, 15).Select(Function(o) "E" & o & "I1")), Shown())
-        Assert.Equal("Page 002 of 003|Page 003 of 003 <", Labels())
+        Assert.Equal("Page 003 of 003| <", Labels())
         mfrmAlbum.ctlPagePrev.PerformClick()
         Assert.Equal(lstrFirst, Shown())
         Assert.Equal("Page 001 of 003|Page 002 of 003 >", Labels())
@@ -112,6 +115,22 @@ Public Class AlbumTests
         mfrmAlbum.ctlPageNext.PerformClick()
         Search("Doe")
         Assert.Equal(lstrFirst, Shown())
+        Assert.Equal("Page 001 of 003|Page 002 of 003 >", Labels())
+    End Sub
+
+    <Fact>
+    Public Sub ResizeOnTheSecondSpreadReleasesTheBoxesAndShowsTheFirstSpreadOf20ImagesAPage()
+        For lintEntry As Integer = 1 To 45
+            AlbumSearchTests.Entry(1, lintEntry, "2024-10-01", "D,1.5")
+        Next
+        Start()
+        mfrmAlbum.ctlPageNext.PerformClick()
+        Dim lobjOld() As BS_CTRL_Base.PictureBox = mfrmAlbum.Controls.OfType(Of BS_CTRL_Base.PictureBox).ToArray
+        ' Room for 5 x 8 cells a grid: each grid takes the 20 wanted.
+        mfrmAlbum.Size = New Size(1200, 900)
+        Assert.All(lobjOld, Sub(o) Assert.True(o.IsDisposed))
+        Assert.Equal(40, mfrmAlbum.Controls.OfType(Of BS_CTRL_Base.PictureBox).Count)
+        Assert.Equal(String.Join(",", Enumerable.Range(1, 40).Select(Function(o) "E" & o & "I1")), Shown())
         Assert.Equal("Page 001 of 003|Page 002 of 003 >", Labels())
     End Sub
 
