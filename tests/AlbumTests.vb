@@ -97,7 +97,7 @@ Public Class AlbumTests
     End Sub
 
     <Fact>
-    Public Sub NextAndPreviousTurnSpreadsOf30And45ImagesMakeThreePagesAndASearchStartsAgain()
+    Public Sub NextAndPreviousTurnSpreadsOf30And45ImagesMakeThreePagesAndASearchOrAResizeStartsAgain()
         For lintEntry As Integer = 1 To 45
             AlbumSearchTests.Entry(1, lintEntry, "2024-10-01", "D,1.5")
         Next
@@ -116,17 +116,10 @@ Public Class AlbumTests
         Search("Doe")
         Assert.Equal(lstrFirst, Shown())
         Assert.Equal("Page 001 of 003|Page 002 of 003 >", Labels())
-    End Sub
-
-    <Fact>
-    Public Sub ResizeOnTheSecondSpreadReleasesTheBoxesAndShowsTheFirstSpreadOf20ImagesAPage()
-        For lintEntry As Integer = 1 To 45
-            AlbumSearchTests.Entry(1, lintEntry, "2024-10-01", "D,1.5")
-        Next
-        Start()
+        ' A resize on the second spread releases the boxes and starts again at the first spread,
+        ' with room for 5 x 8 cells a grid: each grid takes the 20 wanted.
         mfrmAlbum.ctlPageNext.PerformClick()
         Dim lobjOld() As BS_CTRL_Base.PictureBox = mfrmAlbum.Controls.OfType(Of BS_CTRL_Base.PictureBox).ToArray
-        ' Room for 5 x 8 cells a grid: each grid takes the 20 wanted.
         mfrmAlbum.Size = New Size(1200, 900)
         Assert.All(lobjOld, Sub(o) Assert.True(o.IsDisposed))
         Assert.Equal(40, mfrmAlbum.Controls.OfType(Of BS_CTRL_Base.PictureBox).Count)
