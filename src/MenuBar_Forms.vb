@@ -87,32 +87,31 @@ Public Class MenuBar_Forms
     ''' viewings.
     ''' </summary>
     Private Sub mctlMenuBarItem_Forms_Deer_Harvest_Click(ByVal vobjSender As System.Object, ByVal vobjEventArgs As System.EventArgs) Handles mctlMenuBarItem_Forms_Deer_Harvest.Click
-        Me.ShowReport(CType(New BS_RO_Wildlife_Forms.RPT_WILDLIFE_DEER_HARVEST, Object))
+        Me.ShowReport(New BS_RO_Wildlife_Forms.RPT_WILDLIFE_DEER_HARVEST)
     End Sub
     Private Sub mctlMenuBarItem_Forms_Deer_Observation_Click(ByVal vobjSender As System.Object, ByVal vobjEventArgs As System.EventArgs) Handles mctlMenuBarItem_Forms_Deer_Observation.Click
-        Me.ShowReport(CType(New BS_RO_Wildlife_Forms.RPT_WILDLIFE_DEER_OBSERVATION, Object))
+        Me.ShowReport(New BS_RO_Wildlife_Forms.RPT_WILDLIFE_DEER_OBSERVATION)
     End Sub
     Private Sub mctlMenuBarItem_Forms_Deer_Sign_Click(ByVal vobjSender As System.Object, ByVal vobjEventArgs As System.EventArgs) Handles mctlMenuBarItem_Forms_Deer_Sign.Click
-        Me.ShowReport(CType(New BS_RO_Wildlife_Forms.RPT_WILDLIFE_DEER_SIGN, Object))
+        Me.ShowReport(New BS_RO_Wildlife_Forms.RPT_WILDLIFE_DEER_SIGN)
     End Sub
     Private Sub mctlMenuBarItem_Forms_General_Habitat_Click(ByVal vobjSender As System.Object, ByVal vobjEventArgs As System.EventArgs) Handles mctlMenuBarItem_Forms_General_Habitat.Click
-        Me.ShowReport(CType(New BS_RO_Wildlife_Forms.RPT_LM_HABITAT, Object))
+        Me.ShowReport(New BS_RO_Wildlife_Forms.RPT_LM_HABITAT)
     End Sub
     Private Sub mctlMenuBarItem_Forms_General_Location_Click(ByVal vobjSender As System.Object, ByVal vobjEventArgs As System.EventArgs) Handles mctlMenuBarItem_Forms_General_Location.Click
-        Me.ShowReport(CType(New BS_RO_Wildlife_Forms.RPT_LOCATION, Object))
+        Me.ShowReport(New BS_RO_Wildlife_Forms.RPT_LOCATION)
     End Sub
     Private Sub mctlMenuBarItem_Forms_Wildlife_Harvest_Click(ByVal vobjSender As System.Object, ByVal vobjEventArgs As System.EventArgs) Handles mctlMenuBarItem_Forms_Wildlife_Harvest.Click
-        Me.ShowReport(CType(New BS_RO_Wildlife_Forms.RPT_WILDLIFE_GENERAL_HARVEST, Object))
+        Me.ShowReport(New BS_RO_Wildlife_Forms.RPT_WILDLIFE_GENERAL_HARVEST)
     End Sub
     Private Sub mctlMenuBarItem_Forms_Wildlife_Observation_Click(ByVal vobjSender As System.Object, ByVal vobjEventArgs As System.EventArgs) Handles mctlMenuBarItem_Forms_Wildlife_Observation.Click
-        Me.ShowReport(CType(New BS_RO_Wildlife_Forms.RPT_WILDLIFE_GENERAL_OBSERVATION, Object))
+        Me.ShowReport(New BS_RO_Wildlife_Forms.RPT_WILDLIFE_GENERAL_OBSERVATION)
     End Sub
     ''' <summary>
     ''' The report arrives typed as Object and is assigned to the viewer as is. Failures are
     ''' reported through mobjApp.HandleError rather than rethrown.
     ''' </summary>
     Private Sub ShowReport(ByRef robjRO As Object)
-        Const cstrSub As String = "ShowReport"
         Dim objProgress As New DlgProgressIndicator
 
         Try
