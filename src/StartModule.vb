@@ -334,7 +334,6 @@ Module StartModule
         ' Get some basic formatting for use in assigning names and other values.
         '---------------------------------------------------------------------------
         Dim mTblAppData As New BS_DO_App_Main.TBL_APP_DATA
-        Dim mDataSet As New BS_DO_App_Main.DS_APP_DATA
         Dim mDataRow As BS_DO_App_Main.DS_APP_DATA.APP_DATARow
 
         '-----------------------------------------------------

@@ -529,9 +529,7 @@ Public Class mdpMain
 	''' </summary>
 	Sub InfoRefresh_DatabaseData(ByVal vstrKey As String, ByRef rstrValue As String)
 		Dim lclsDO_APP_DATA As BS_DO_App_Main.TBL_APP_DATA
-		Dim lclsDO_DS_APP_DATA As BS_DO_App_Main.DS_APP_DATA
 		lclsDO_APP_DATA = New BS_DO_App_Main.TBL_APP_DATA
-		lclsDO_DS_APP_DATA = New BS_DO_App_Main.DS_APP_DATA
 
 		lclsDO_APP_DATA.Populate(vstrKey)
 
@@ -675,10 +673,8 @@ Public Class mdpMain
 	Sub InfoSave_DatabaseData(ByVal vstrDesc As String, ByVal vstrKey As String, ByVal vstrValue As String)
 		Dim lbolUpdate As Boolean
 		Dim lclsDO_APP_DATA As BS_DO_App_Main.TBL_APP_DATA
-		Dim lclsDO_DS_APP_DATA As BS_DO_App_Main.DS_APP_DATA
 		lbolUpdate = False
 		lclsDO_APP_DATA = New BS_DO_App_Main.TBL_APP_DATA
-		lclsDO_DS_APP_DATA = New BS_DO_App_Main.DS_APP_DATA
 
 		lclsDO_APP_DATA.Populate(vstrKey)
 
