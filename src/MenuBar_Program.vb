@@ -87,9 +87,9 @@ Public Class MenuBar_Program
 
     End Sub
 
-    Public Sub DisableMenuItems(ByVal rstrReason As String)
+    Public Sub DisableMenuItems(ByVal vstrReason As String)
 
-        Select Case rstrReason.ToUpper()
+        Select Case vstrReason.ToUpper()
             Case "ENABLE"
                 Me.mctlMenuBarItem_Program_NewJournal.Enabled = True
                 Me.mctlMenuBarItem_Program_OpenJournal.Enabled = True
@@ -724,14 +724,12 @@ Public Class MenuBar_Program
         objAssembly = System.Reflection.Assembly.LoadFrom(vstrFileName)
         Dim objType As System.Type = objAssembly.GetType(vstrNameSpace)
         If objType Is Nothing Then Throw New Exception("Unable to instanciate the properties window for the '" & vstrDescription & "' journal.")
-        Dim objObjTest As Object = Activator.CreateInstance(objType)
-        If objObjTest Is Nothing Then Throw New Exception("Unable to load the properties window for the '" & vstrDescription & "' journal.")
-        objForm = CType(objObjTest, System.Windows.Forms.Form)
+        Dim objInstance As Object = Activator.CreateInstance(objType)
+        If objInstance Is Nothing Then Throw New Exception("Unable to load the properties window for the '" & vstrDescription & "' journal.")
+        objForm = CType(objInstance, System.Windows.Forms.Form)
         If objForm Is Nothing Then Throw New Exception("Unable to create the properties window for the '" & vstrDescription & "' journal.")
 
-        Dim objWindow As BS_CTRL_Base.Form = CType(objForm, BS_CTRL_Base.Form)
-
-        Return objWindow
+        Return CType(objForm, BS_CTRL_Base.Form)
 
     End Function
 

@@ -128,13 +128,13 @@ Public Class MenuBar_Wildlife
     ''' unchanged. A Nothing reason throws on ToUpper. Only the top item is toggled, which blocks or
     ''' allows all of its submenus together. Its visibility follows the product type loaded by then.
     ''' </summary>
-    Public Sub DisableMenuItems(ByVal rstrReason As String)
+    Public Sub DisableMenuItems(ByVal vstrReason As String)
 
         ' The following are valid reasons.
         ' 1. No Journals
 
         mctlMenuBarItem_Journal.Visible = (mobjApp.PRODUCT_TYPE_ID >= 4000 And mobjApp.PRODUCT_TYPE_ID < 5000)
-        Select Case rstrReason.ToUpper
+        Select Case vstrReason.ToUpper
             ' This reason re-enables the menu despite the method's name.
             Case "ENABLE"
                 mctlMenuBarItem_Journal.Enabled = True
