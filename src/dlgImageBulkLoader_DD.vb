@@ -122,12 +122,12 @@ Public Class dlgImageBulkLoader_DD
         MyBase.InfoSave(vobjSender)
         Call Me.InfoValid(vobjSender)
 
-        Dim tbolVerbose As Boolean = False
+        Dim tbolIsUpdate As Boolean = False
 
         Dim tobjAGE As Object
         Dim tobjSEX As Object = Nothing
 
-        tbolVerbose = False
+        tbolIsUpdate = False
 
         ' The totals row stores the full trimmed label, such as "Quality Bucks", not the
         ' one-letter code.
@@ -187,8 +187,8 @@ Public Class dlgImageBulkLoader_DD
             mintEntry_ID = objEntry.GetNextPrimaryKey(mintJournal_ID)
 
             mobjEntryDate = tobjTimeStamp
-            tbolVerbose = False
-            Call objEntry.InsertUpdate(Now.ToString("yyyy-MM-dd HH:mm:ss"), Now.ToString("yyyy-MM-dd HH:mm:ss"), tobjTimeStamp, "AutoLoaded Whitetail Observation", 0, mintEntry_ID, 0, mintJournal_ID, "", 4, Not tbolVerbose)
+            tbolIsUpdate = False
+            Call objEntry.InsertUpdate(Now.ToString("yyyy-MM-dd HH:mm:ss"), Now.ToString("yyyy-MM-dd HH:mm:ss"), tobjTimeStamp, "AutoLoaded Whitetail Observation", 0, mintEntry_ID, 0, mintJournal_ID, "", 4, Not tbolIsUpdate)
 
             Call InfoSave_ObservationInfo()
         End If
@@ -201,8 +201,8 @@ Public Class dlgImageBulkLoader_DD
         Dim objTotal As New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER__TOTALS
         mintTotal_ID = objTotal.GetNextPrimaryKey(mintEntry_ID, mintJournal_ID)
 
-        tbolVerbose = False
-        Call objTotal.InsertUpdate(Me.ctlAge.Text, mintEntry_ID, tobjSEX, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Me.ctlNumberObserved.Text, mobjTIME_OBSERVED, mintTotal_ID, Not tbolVerbose)
+        tbolIsUpdate = False
+        Call objTotal.InsertUpdate(Me.ctlAge.Text, mintEntry_ID, tobjSEX, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Me.ctlNumberObserved.Text, mobjTIME_OBSERVED, mintTotal_ID, Not tbolIsUpdate)
 
     End Sub
 
@@ -299,21 +299,21 @@ Public Class dlgImageBulkLoader_DD
     End Sub
 
     Public Sub InfoSave_ObservationInfo()
-        Dim tbolVerbose As Boolean = False
+        Dim tbolIsUpdate As Boolean = False
 
         Dim objDeerObs As New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER
-        tbolVerbose = False
+        tbolIsUpdate = False
         Dim tobjLocation_ID As Object = Nothing
 
-        Call objDeerObs.InsertUpdate(mintEntry_ID, 2, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Not tbolVerbose)
+        Call objDeerObs.InsertUpdate(mintEntry_ID, 2, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Not tbolIsUpdate)
 
     End Sub
 
     Public Sub InfoSave_ObservationInfo_Deer()
-        Dim tbolVerbose As Boolean = False
+        Dim tbolIsUpdate As Boolean = False
 
         Dim objDeer As New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS
-        tbolVerbose = False
+        tbolIsUpdate = False
         Dim tobjDEER_ATTRIBUTE As Object = Nothing
 
         Dim tobjAGE_APPROXIMATE As Object = Me.ctlAge.Text.Trim
@@ -339,7 +339,7 @@ Public Class dlgImageBulkLoader_DD
             End Select
         End If
 
-        Call objDeer.InsertUpdate(tobjDEER_ATTRIBUTE, mintEntry_ID, tobjAGE_APPROXIMATE, tobjANTLER_CLASS, tobjGENDER, tobjOTHER_CHARACTERISTICS, mintIMAGE_ID, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, tobjMIN, tobjMAX, Not tbolVerbose)
+        Call objDeer.InsertUpdate(tobjDEER_ATTRIBUTE, mintEntry_ID, tobjAGE_APPROXIMATE, tobjANTLER_CLASS, tobjGENDER, tobjOTHER_CHARACTERISTICS, mintIMAGE_ID, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, tobjMIN, tobjMAX, Not tbolIsUpdate)
 
         If tobjGENDER Is Nothing Then Exit Sub
 
@@ -352,16 +352,16 @@ Public Class dlgImageBulkLoader_DD
     End Sub
 
     Public Sub InfoSave_MI_Buck()
-        Dim tbolVerbose As Boolean = False
+        Dim tbolIsUpdate As Boolean = False
 
         Dim objDeerMI As New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK
         Call objDeerMI.Populate(mintEntry_ID, mintIMAGE_ID, mintJournal_ID)
 
-        tbolVerbose = False
+        tbolIsUpdate = False
         ' If this entry and image already have a buck row, the final argument passed to
         ' InsertUpdate becomes False instead of True.
         If objDeerMI.DataSet.APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK.Rows.Count > 0 Then
-            tbolVerbose = True
+            tbolIsUpdate = True
         End If
 
         Dim tobjSIDE_OF_BODY_AFFECTED As Object = Nothing
@@ -370,7 +370,7 @@ Public Class dlgImageBulkLoader_DD
         Dim tobjDESCRIPTION As Object = Nothing
         Dim tobjAGE_CLASS As Object = Nothing
 
-        Call objDeerMI.InsertUpdate(Me.ctlAntler_BooneCrokett.Text.Trim, Nothing, Nothing, Nothing, Nothing, Nothing, mintEntry_ID, tobjSIDE_OF_BODY_AFFECTED, tstrICD_CODE, tobjAGE_CLASS, tobjINJURY_OR_DEFORMITY, tobjDESCRIPTION, mintIMAGE_ID, mintJournal_ID, Not tbolVerbose)
+        Call objDeerMI.InsertUpdate(Me.ctlAntler_BooneCrokett.Text.Trim, Nothing, Nothing, Nothing, Nothing, Nothing, mintEntry_ID, tobjSIDE_OF_BODY_AFFECTED, tstrICD_CODE, tobjAGE_CLASS, tobjINJURY_OR_DEFORMITY, tobjDESCRIPTION, mintIMAGE_ID, mintJournal_ID, Not tbolIsUpdate)
 
     End Sub
 
@@ -414,9 +414,9 @@ Public Class dlgImageBulkLoader_DD
     End Sub
 
     Public Sub Update_Control()
-        Dim tbolVerbose As Boolean = False
+        Dim tbolAgeButtonEnabled As Boolean = False
 
-        tbolVerbose = False
+        tbolAgeButtonEnabled = False
         Dim tmpValue As Object = Nothing
         If Me.ctlSex.Text.Length >= 1 Then
             ' Choosing fawns forces the age to "0.5". For fawns, unidentifieds or a blank sex, the
@@ -426,11 +426,11 @@ Public Class dlgImageBulkLoader_DD
                     Me.ctlAge.Text = "0.5"
                 End If
             End If
-            tbolVerbose = True
+            tbolAgeButtonEnabled = True
             If Me.ctlSex.Text.Trim.ToUpper = "FAWNS" Or Me.ctlSex.Text.Trim.ToUpper = "UNIDENTIFIEDS" Or Me.ctlSex.Text.Trim.ToUpper = "" Then
-                tbolVerbose = False
+                tbolAgeButtonEnabled = False
             End If
-            Me.ctlBtnImagesAge.Enabled = tbolVerbose
+            Me.ctlBtnImagesAge.Enabled = tbolAgeButtonEnabled
         Else
             Me.ctlBtnImagesAge.Enabled = True
         End If
