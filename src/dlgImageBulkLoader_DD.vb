@@ -314,15 +314,15 @@ Public Class dlgImageBulkLoader_DD
 
         Dim objDeer As New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS
         tbolIsUpdate = False
-        Dim tobjDEER_ATTRIBUTE As Object = Nothing
+        Dim tobjCOMMENT_ID As Object = Nothing
 
-        Dim tobjAGE_APPROXIMATE As Object = Me.ctlAge.Text.Trim
-        Dim tobjANTLER_CLASS As Object = Nothing
+        Dim tobjESTIMATED_AGE As Object = Me.ctlAge.Text.Trim
+        Dim tobjESTIMATED_AGE_WEEKS As Object = Nothing
         Dim tobjGENDER As Object = Nothing
-        Dim tobjOTHER_CHARACTERISTICS As Object = Nothing
+        Dim tobjANTLER_BC_UNOFFICIAL As Object = Nothing
 
-        Dim tobjMIN As Object = Nothing
-        Dim tobjMAX As Object = Nothing
+        Dim tobjTRACKINGNO_ID As Object = Nothing
+        Dim tobjTRACKINGNO_JOURNAL_ID As Object = Nothing
 
         ' Only the first letter of the sex text is used. "Bucks" and "Quality Bucks" both become
         ' "B". Any other first letter leaves the gender Nothing, and no buck row is written.
@@ -339,7 +339,7 @@ Public Class dlgImageBulkLoader_DD
             End Select
         End If
 
-        Call objDeer.InsertUpdate(tobjDEER_ATTRIBUTE, mintEntry_ID, tobjAGE_APPROXIMATE, tobjANTLER_CLASS, tobjGENDER, tobjOTHER_CHARACTERISTICS, mintIMAGE_ID, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, tobjMIN, tobjMAX, Not tbolIsUpdate)
+        Call objDeer.InsertUpdate(tobjCOMMENT_ID, mintEntry_ID, tobjESTIMATED_AGE, tobjESTIMATED_AGE_WEEKS, tobjGENDER, tobjANTLER_BC_UNOFFICIAL, mintIMAGE_ID, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, tobjTRACKINGNO_ID, tobjTRACKINGNO_JOURNAL_ID, Not tbolIsUpdate)
 
         If tobjGENDER Is Nothing Then Exit Sub
 
@@ -364,13 +364,13 @@ Public Class dlgImageBulkLoader_DD
             tbolIsUpdate = True
         End If
 
-        Dim tobjSIDE_OF_BODY_AFFECTED As Object = Nothing
-        Dim tstrICD_CODE As Object = Nothing
-        Dim tobjINJURY_OR_DEFORMITY As Object = Nothing
-        Dim tobjDESCRIPTION As Object = Nothing
-        Dim tobjAGE_CLASS As Object = Nothing
+        Dim tobjHARVEST_ENTRY_ID As Object = Nothing
+        Dim tobjHARVEST_IMAGE_ID As Object = Nothing
+        Dim tobjOBSERVATION_JOURNAL_ID As Object = Nothing
+        Dim tobjOBSERVATION_DEER_ID As Object = Nothing
+        Dim tobjMI_BUCK_ID As Object = Nothing
 
-        Call objDeerMI.InsertUpdate(Me.ctlAntler_BooneCrokett.Text.Trim, Nothing, Nothing, Nothing, Nothing, Nothing, mintEntry_ID, tobjSIDE_OF_BODY_AFFECTED, tstrICD_CODE, tobjAGE_CLASS, tobjINJURY_OR_DEFORMITY, tobjDESCRIPTION, mintIMAGE_ID, mintJournal_ID, Not tbolIsUpdate)
+        Call objDeerMI.InsertUpdate(Me.ctlAntler_BooneCrokett.Text.Trim, Nothing, Nothing, Nothing, Nothing, Nothing, mintEntry_ID, tobjHARVEST_ENTRY_ID, tobjHARVEST_IMAGE_ID, tobjMI_BUCK_ID, tobjOBSERVATION_JOURNAL_ID, tobjOBSERVATION_DEER_ID, mintIMAGE_ID, mintJournal_ID, Not tbolIsUpdate)
 
     End Sub
 
