@@ -689,15 +689,15 @@ Public Class dlgImageBulkLoader
         lobjIMAGE_ID = lobjObservationImages.GetNextPrimaryKey(mintEntry_ID, mintJournal_ID)
 
         Dim lobjFile As New System.IO.FileInfo(mastrFileNames(mintIMAGE_INDEX))
-        Dim IMAGE_EXPECTED_DATETIME As Object = Nothing
+        Dim IMAGE_CREATED_DATETIME As Object = Nothing
         Dim IMAGE_MODIFIED_DATETIME As Object = Nothing
         Dim IMAGE_LOCATION_PATH As Object = Nothing
         Dim IMAGE_LOCATION_FILE As Object = Nothing
         Dim IMAGE_DISK_SIZE As Object = Nothing
         If Not lobjFile Is Nothing Then
-            ' The file's creation time is stored as the expected datetime, and its last write time
+            ' The file's creation time is stored as the created datetime, and its last write time
             ' as the modified datetime.
-            IMAGE_EXPECTED_DATETIME = lobjFile.CreationTime.ToString("yyyy-MM-dd HH:mm:ss")
+            IMAGE_CREATED_DATETIME = lobjFile.CreationTime.ToString("yyyy-MM-dd HH:mm:ss")
             IMAGE_MODIFIED_DATETIME = lobjFile.LastWriteTime.ToString("yyyy-MM-dd HH:mm:ss")
             IMAGE_LOCATION_PATH = lobjFile.DirectoryName
             IMAGE_LOCATION_FILE = lobjFile.Name
@@ -709,19 +709,19 @@ Public Class dlgImageBulkLoader
             End If
         End If
 
-        Dim lbytImageOriginal As Object = Nothing
-        Dim lbytImageThumbnail As Object = Nothing
+        Dim lobjIMAGE_ORIGINAL As Object = Nothing
+        Dim lobjIMAGE_THUMBNAIL As Object = Nothing
         ' The original and the thumbnail are stored only when an image is shown and Save Image is
         ' checked. Otherwise both keys stay Nothing and the image row keeps only the file details.
         If Not lobjImage Is Nothing And ctlSaveImage.Checked = True Then
-            InfoSave_ImageInfo_Original(lobjImage, lbytImageOriginal, lbytImageThumbnail)
+            InfoSave_ImageInfo_Original(lobjImage, lobjIMAGE_ORIGINAL, lobjIMAGE_THUMBNAIL)
         End If
 
         lobjObservationImages.InsertUpdate("", _
-        mintEntry_ID, lobjIMAGE_ID, lbytImageOriginal, _
-        0, lbytImageThumbnail, _
+        mintEntry_ID, lobjIMAGE_ID, lobjIMAGE_ORIGINAL, _
+        0, lobjIMAGE_THUMBNAIL, _
         mintJournal_ID, _
-        IMAGE_EXPECTED_DATETIME, _
+        IMAGE_CREATED_DATETIME, _
         IMAGE_MODIFIED_DATETIME, _
         IMAGE_LOCATION_PATH, _
         IMAGE_LOCATION_FILE, _
@@ -857,18 +857,18 @@ Public Class dlgImageBulkLoader
         If lobjMI_BUCK.DataSet.APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK.Rows.Count > 0 Then
             lbolIsLogChange = True
         End If
-        Dim lintEntry_ID As Object = Nothing
-        Dim lintImage_ID As Object = Nothing
-        Dim lintObservationJournal_ID As Object = Nothing
-        Dim lintObservationDeer_ID As Object = Nothing
-        Dim lintMIBuck_ID As Object = Nothing
+        Dim lobjHarvestEntry_ID As Object = Nothing
+        Dim lobjHarvestImage_ID As Object = Nothing
+        Dim lobjObservationJournal_ID As Object = Nothing
+        Dim lobjObservationDeer_ID As Object = Nothing
+        Dim lobjMIBuck_ID As Object = Nothing
 
         ' The antler score is stored as trimmed text from the box.
         lobjMI_BUCK.InsertUpdate( _
         ctlAntler_BooneCrokett.Text.Trim, _
         Nothing, Nothing, Nothing, _
         Nothing, Nothing, _
-        mintEntry_ID, lintEntry_ID, lintImage_ID, lintMIBuck_ID, lintObservationJournal_ID, lintObservationDeer_ID, _
+        mintEntry_ID, lobjHarvestEntry_ID, lobjHarvestImage_ID, lobjMIBuck_ID, lobjObservationJournal_ID, lobjObservationDeer_ID, _
         mintIMAGE_ID, mintJournal_ID, Not lbolIsLogChange)
     End Sub
 
