@@ -135,7 +135,7 @@ Public Class dlgImageBulkLoader
             lfrmDialog.ShowDialog(Me)
             ' A dialog closed without a choice leaves the current antler score unchanged.
             If lfrmDialog.mobjValue Is Nothing = False Then
-                ctlAntler_BooneCrokett.Text = CStr(lfrmDialog.mobjValue.ToString)
+                ctlAntler_BooneCrokett.Text = lfrmDialog.mobjValue.ToString
             End If
             lfrmDialog.Dispose()
             lfrmDialog = Nothing
@@ -261,7 +261,7 @@ Public Class dlgImageBulkLoader
             End If
             lfrmDialog.ShowDialog(Me)
             If lfrmDialog.mobjValue Is Nothing = False Then
-                ctlAge.Text = CStr(lfrmDialog.mobjValue.ToString)
+                ctlAge.Text = lfrmDialog.mobjValue.ToString
             End If
             lfrmDialog.Dispose()
             lfrmDialog = Nothing
@@ -280,7 +280,7 @@ Public Class dlgImageBulkLoader
             Dim lfrmDialog As New BS_CO_Wildlife_Deer.dlgSelectionImageSex()
             lfrmDialog.ShowDialog(Me)
             If lfrmDialog.mobjValue Is Nothing = False Then
-                ctlSex.Text = CStr(lfrmDialog.mobjValue.ToString)
+                ctlSex.Text = lfrmDialog.mobjValue.ToString
                 ' Picking Does or Fawns unchecks Save Image. Picking any other value does not
                 ' check it again.
                 If ctlSex.Text.Trim.ToUpper = "DOES" Or ctlSex.Text.Trim.ToUpper = "FAWNS" Then
@@ -517,7 +517,7 @@ Public Class dlgImageBulkLoader
             If mastrFileNames.GetLength(0) > 0 Then
                 ' The "###" format drops leading zeros. With index 4 and 12 files the label reads
                 ' "Image 5 of 12".
-                ctlImageIndicator.Text = "Image " & CInt(vintIndex + 1).ToString("###") & " of " & CInt(mastrFileNames.GetLength(0)).ToString("###")
+                ctlImageIndicator.Text = "Image " & (vintIndex + 1).ToString("###") & " of " & mastrFileNames.GetLength(0).ToString("###")
                 ' The index is set before loading, so navigation and saving follow it even when
                 ' the file cannot be decoded.
                 mintIMAGE_INDEX = vintIndex
@@ -754,8 +754,6 @@ Public Class dlgImageBulkLoader
         ThumbData.Position = 0
         imgThumbNail = New Bitmap(ThumbData)
 
-        Dim lobjImage As Image = imgThumbNail
-
         Dim lobjAppEntryJournalImagesOriginal As BS_DO_App_Main.TBL_APP_ENTRY_JOURNAL_IMAGES_ORIGINAL
         lobjAppEntryJournalImagesOriginal = New BS_DO_App_Main.TBL_APP_ENTRY_JOURNAL_IMAGES_ORIGINAL
         ' The original and the thumbnail each get their own key. Both keys are handed back through
@@ -765,7 +763,7 @@ Public Class dlgImageBulkLoader
         Dim lobjAppEntryJournalImagesThumbnail As BS_DO_App_Main.TBL_APP_ENTRY_JOURNAL_IMAGES_THUMBNAIL
         lobjAppEntryJournalImagesThumbnail = New BS_DO_App_Main.TBL_APP_ENTRY_JOURNAL_IMAGES_THUMBNAIL
         robjIMAGE_THUMBNAIL = lobjAppEntryJournalImagesThumbnail.GetNextPrimaryKey()
-        lobjAppEntryJournalImagesThumbnail.InsertUpdate(robjIMAGE_THUMBNAIL, lobjImage, True)
+        lobjAppEntryJournalImagesThumbnail.InsertUpdate(robjIMAGE_THUMBNAIL, imgThumbNail, True)
         imgThumbNail.Dispose()
         ThumbData.Dispose()
     End Sub
@@ -957,7 +955,7 @@ Public Class dlgImageBulkLoader
                         drowMIBuck = CType(lobjMIBuck.DataSet.APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK.Rows(0), BS_DO_Wildlife.DS_APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK.APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCKRow)
                         With drowMIBuck
                             If .IsANTLER_BC_UNOFFICIALNull = False Then
-                                Me.ctlAntler_BooneCrokett.Text = CStr(.ANTLER_BC_UNOFFICIAL.ToString.Trim)
+                                Me.ctlAntler_BooneCrokett.Text = .ANTLER_BC_UNOFFICIAL.ToString.Trim
                             End If
                         End With
                     End If
