@@ -777,7 +777,6 @@ Public Class dlgImageBulkLoader
         Dim lbolIsLogChange As Boolean
         lobjObservation = New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER
         lbolIsLogChange = False
-        Dim lobjCOMMENT_ID As Object = Nothing
 
         lobjObservation.InsertUpdate( _
         mintEntry_ID, _
@@ -974,7 +973,6 @@ Public Class dlgImageBulkLoader
         Dim lbolFlag As Boolean = False
         '================================================================================
         lbolFlag = False
-        Dim lstrGender As Object = Nothing
         If ctlSex.Text.Length >= 1 Then
             ' Fawns always get an age of 0.5.
             If ctlSex.Text.Trim.ToUpper = "DOES" Or ctlSex.Text.Trim.ToUpper = "FAWNS" Then

@@ -124,7 +124,6 @@ Public Class dlgImageBulkLoader_DD
 
         Dim tbolIsUpdate As Boolean = False
 
-        Dim tobjAGE As Object
         Dim tobjSEX As Object = Nothing
 
         tbolIsUpdate = False
@@ -303,7 +302,6 @@ Public Class dlgImageBulkLoader_DD
 
         Dim objDeerObs As New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER
         tbolIsUpdate = False
-        Dim tobjLocation_ID As Object = Nothing
 
         Call objDeerObs.InsertUpdate(mintEntry_ID, 2, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Not tbolIsUpdate)
 
@@ -417,7 +415,6 @@ Public Class dlgImageBulkLoader_DD
         Dim tbolAgeButtonEnabled As Boolean = False
 
         tbolAgeButtonEnabled = False
-        Dim tmpValue As Object = Nothing
         If Me.ctlSex.Text.Length >= 1 Then
             ' Choosing fawns forces the age to "0.5". For fawns, unidentifieds or a blank sex, the
             ' age picture button is turned off.
