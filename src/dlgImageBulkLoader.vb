@@ -970,9 +970,9 @@ Public Class dlgImageBulkLoader
 #Region "Methods - Update_Control"
 
     Public Sub Update_Control()
-        Dim lbolFlag As Boolean = False
+        Dim lbolAgeButtonEnabled As Boolean = False
         '================================================================================
-        lbolFlag = False
+        lbolAgeButtonEnabled = False
         If ctlSex.Text.Length >= 1 Then
             ' Fawns always get an age of 0.5.
             If ctlSex.Text.Trim.ToUpper = "DOES" Or ctlSex.Text.Trim.ToUpper = "FAWNS" Then
@@ -980,13 +980,13 @@ Public Class dlgImageBulkLoader
                     ctlAge.Text = "0.5"
                 End If
             End If
-            lbolFlag = True
+            lbolAgeButtonEnabled = True
             ' The age picture button is turned off for Fawns, Unidentifieds and text made only of
             ' spaces. Empty text turns it on.
             If ctlSex.Text.Trim.ToUpper = "FAWNS" Or ctlSex.Text.Trim.ToUpper = "UNIDENTIFIEDS" Or ctlSex.Text.Trim.ToUpper = "" Then
-                lbolFlag = False
+                lbolAgeButtonEnabled = False
             End If
-            ctlBtnImagesAge.Enabled = lbolFlag
+            ctlBtnImagesAge.Enabled = lbolAgeButtonEnabled
         Else
             ctlBtnImagesAge.Enabled = True
         End If

@@ -740,10 +740,10 @@ Public Class dlgImageBulkLoader_DD
                     ' shown before is disposed once another one is shown.
                     Me.ctlImageDisplay.Image = System.Drawing.Image.FromFile(mastrFileNames(vintIndex).ToString)
                 Catch
-                    Dim tobjCallingAsm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
+                    Dim tobjExecutingAsm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
                     ' This name has to match the embedded resource's full name, or no placeholder
                     ' is shown.
-                    Dim tstrmResource As System.IO.Stream = tobjCallingAsm.GetManifestResourceStream("App_Main.NoImageAvailable.bmp")
+                    Dim tstrmResource As System.IO.Stream = tobjExecutingAsm.GetManifestResourceStream("App_Main.NoImageAvailable.bmp")
                     If Not tstrmResource Is Nothing Then
                         Dim tobjImageMissing As New Bitmap(tstrmResource)
                         If Not tobjImageMissing Is Nothing Then
