@@ -135,7 +135,7 @@ Public Class dlgImageBulkLoader
             lfrmDialog.ShowDialog(Me)
             ' A dialog closed without a choice leaves the current antler score unchanged.
             If lfrmDialog.mobjValue Is Nothing = False Then
-                ctlAntler_BooneCrokett.Text = CStr(lfrmDialog.mobjValue.ToString)
+                ctlAntler_BooneCrokett.Text = lfrmDialog.mobjValue.ToString
             End If
             lfrmDialog.Dispose()
             lfrmDialog = Nothing
@@ -261,7 +261,7 @@ Public Class dlgImageBulkLoader
             End If
             lfrmDialog.ShowDialog(Me)
             If lfrmDialog.mobjValue Is Nothing = False Then
-                ctlAge.Text = CStr(lfrmDialog.mobjValue.ToString)
+                ctlAge.Text = lfrmDialog.mobjValue.ToString
             End If
             lfrmDialog.Dispose()
             lfrmDialog = Nothing
@@ -280,7 +280,7 @@ Public Class dlgImageBulkLoader
             Dim lfrmDialog As New BS_CO_Wildlife_Deer.dlgSelectionImageSex()
             lfrmDialog.ShowDialog(Me)
             If lfrmDialog.mobjValue Is Nothing = False Then
-                ctlSex.Text = CStr(lfrmDialog.mobjValue.ToString)
+                ctlSex.Text = lfrmDialog.mobjValue.ToString
                 ' Picking Does or Fawns unchecks Save Image. Picking any other value does not
                 ' check it again.
                 If ctlSex.Text.Trim.ToUpper = "DOES" Or ctlSex.Text.Trim.ToUpper = "FAWNS" Then
@@ -517,7 +517,7 @@ Public Class dlgImageBulkLoader
             If mastrFileNames.GetLength(0) > 0 Then
                 ' The "###" format drops leading zeros. With index 4 and 12 files the label reads
                 ' "Image 5 of 12".
-                ctlImageIndicator.Text = "Image " & CInt(vintIndex + 1).ToString("###") & " of " & CInt(mastrFileNames.GetLength(0)).ToString("###")
+                ctlImageIndicator.Text = "Image " & (vintIndex + 1).ToString("###") & " of " & mastrFileNames.GetLength(0).ToString("###")
                 ' The index is set before loading, so navigation and saving follow it even when
                 ' the file cannot be decoded.
                 mintIMAGE_INDEX = vintIndex
@@ -689,15 +689,15 @@ Public Class dlgImageBulkLoader
         lobjIMAGE_ID = lobjObservationImages.GetNextPrimaryKey(mintEntry_ID, mintJournal_ID)
 
         Dim lobjFile As New System.IO.FileInfo(mastrFileNames(mintIMAGE_INDEX))
-        Dim IMAGE_EXPECTED_DATETIME As Object = Nothing
+        Dim IMAGE_CREATED_DATETIME As Object = Nothing
         Dim IMAGE_MODIFIED_DATETIME As Object = Nothing
         Dim IMAGE_LOCATION_PATH As Object = Nothing
         Dim IMAGE_LOCATION_FILE As Object = Nothing
         Dim IMAGE_DISK_SIZE As Object = Nothing
         If Not lobjFile Is Nothing Then
-            ' The file's creation time is stored as the expected datetime, and its last write time
+            ' The file's creation time is stored as the created datetime, and its last write time
             ' as the modified datetime.
-            IMAGE_EXPECTED_DATETIME = lobjFile.CreationTime.ToString("yyyy-MM-dd HH:mm:ss")
+            IMAGE_CREATED_DATETIME = lobjFile.CreationTime.ToString("yyyy-MM-dd HH:mm:ss")
             IMAGE_MODIFIED_DATETIME = lobjFile.LastWriteTime.ToString("yyyy-MM-dd HH:mm:ss")
             IMAGE_LOCATION_PATH = lobjFile.DirectoryName
             IMAGE_LOCATION_FILE = lobjFile.Name
@@ -709,19 +709,19 @@ Public Class dlgImageBulkLoader
             End If
         End If
 
-        Dim lbytImageOriginal As Object = Nothing
-        Dim lbytImageThumbnail As Object = Nothing
+        Dim lobjIMAGE_ORIGINAL As Object = Nothing
+        Dim lobjIMAGE_THUMBNAIL As Object = Nothing
         ' The original and the thumbnail are stored only when an image is shown and Save Image is
         ' checked. Otherwise both keys stay Nothing and the image row keeps only the file details.
         If Not lobjImage Is Nothing And ctlSaveImage.Checked = True Then
-            InfoSave_ImageInfo_Original(lobjImage, lbytImageOriginal, lbytImageThumbnail)
+            InfoSave_ImageInfo_Original(lobjImage, lobjIMAGE_ORIGINAL, lobjIMAGE_THUMBNAIL)
         End If
 
         lobjObservationImages.InsertUpdate("", _
-        mintEntry_ID, lobjIMAGE_ID, lbytImageOriginal, _
-        0, lbytImageThumbnail, _
+        mintEntry_ID, lobjIMAGE_ID, lobjIMAGE_ORIGINAL, _
+        0, lobjIMAGE_THUMBNAIL, _
         mintJournal_ID, _
-        IMAGE_EXPECTED_DATETIME, _
+        IMAGE_CREATED_DATETIME, _
         IMAGE_MODIFIED_DATETIME, _
         IMAGE_LOCATION_PATH, _
         IMAGE_LOCATION_FILE, _
@@ -754,8 +754,6 @@ Public Class dlgImageBulkLoader
         ThumbData.Position = 0
         imgThumbNail = New Bitmap(ThumbData)
 
-        Dim lobjImage As Image = imgThumbNail
-
         Dim lobjAppEntryJournalImagesOriginal As BS_DO_App_Main.TBL_APP_ENTRY_JOURNAL_IMAGES_ORIGINAL
         lobjAppEntryJournalImagesOriginal = New BS_DO_App_Main.TBL_APP_ENTRY_JOURNAL_IMAGES_ORIGINAL
         ' The original and the thumbnail each get their own key. Both keys are handed back through
@@ -765,7 +763,7 @@ Public Class dlgImageBulkLoader
         Dim lobjAppEntryJournalImagesThumbnail As BS_DO_App_Main.TBL_APP_ENTRY_JOURNAL_IMAGES_THUMBNAIL
         lobjAppEntryJournalImagesThumbnail = New BS_DO_App_Main.TBL_APP_ENTRY_JOURNAL_IMAGES_THUMBNAIL
         robjIMAGE_THUMBNAIL = lobjAppEntryJournalImagesThumbnail.GetNextPrimaryKey()
-        lobjAppEntryJournalImagesThumbnail.InsertUpdate(robjIMAGE_THUMBNAIL, lobjImage, True)
+        lobjAppEntryJournalImagesThumbnail.InsertUpdate(robjIMAGE_THUMBNAIL, imgThumbNail, True)
         imgThumbNail.Dispose()
         ThumbData.Dispose()
     End Sub
@@ -779,7 +777,6 @@ Public Class dlgImageBulkLoader
         Dim lbolIsLogChange As Boolean
         lobjObservation = New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER
         lbolIsLogChange = False
-        Dim lobjCOMMENT_ID As Object = Nothing
 
         lobjObservation.InsertUpdate( _
         mintEntry_ID, _
@@ -857,18 +854,18 @@ Public Class dlgImageBulkLoader
         If lobjMI_BUCK.DataSet.APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK.Rows.Count > 0 Then
             lbolIsLogChange = True
         End If
-        Dim lintEntry_ID As Object = Nothing
-        Dim lintImage_ID As Object = Nothing
-        Dim lintObservationJournal_ID As Object = Nothing
-        Dim lintObservationDeer_ID As Object = Nothing
-        Dim lintMIBuck_ID As Object = Nothing
+        Dim lobjHarvestEntry_ID As Object = Nothing
+        Dim lobjHarvestImage_ID As Object = Nothing
+        Dim lobjObservationJournal_ID As Object = Nothing
+        Dim lobjObservationDeer_ID As Object = Nothing
+        Dim lobjMIBuck_ID As Object = Nothing
 
         ' The antler score is stored as trimmed text from the box.
         lobjMI_BUCK.InsertUpdate( _
         ctlAntler_BooneCrokett.Text.Trim, _
         Nothing, Nothing, Nothing, _
         Nothing, Nothing, _
-        mintEntry_ID, lintEntry_ID, lintImage_ID, lintMIBuck_ID, lintObservationJournal_ID, lintObservationDeer_ID, _
+        mintEntry_ID, lobjHarvestEntry_ID, lobjHarvestImage_ID, lobjMIBuck_ID, lobjObservationJournal_ID, lobjObservationDeer_ID, _
         mintIMAGE_ID, mintJournal_ID, Not lbolIsLogChange)
     End Sub
 
@@ -957,7 +954,7 @@ Public Class dlgImageBulkLoader
                         drowMIBuck = CType(lobjMIBuck.DataSet.APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK.Rows(0), BS_DO_Wildlife.DS_APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK.APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCKRow)
                         With drowMIBuck
                             If .IsANTLER_BC_UNOFFICIALNull = False Then
-                                Me.ctlAntler_BooneCrokett.Text = CStr(.ANTLER_BC_UNOFFICIAL.ToString.Trim)
+                                Me.ctlAntler_BooneCrokett.Text = .ANTLER_BC_UNOFFICIAL.ToString.Trim
                             End If
                         End With
                     End If
@@ -973,10 +970,9 @@ Public Class dlgImageBulkLoader
 #Region "Methods - Update_Control"
 
     Public Sub Update_Control()
-        Dim lbolFlag As Boolean = False
+        Dim lbolAgeButtonEnabled As Boolean = False
         '================================================================================
-        lbolFlag = False
-        Dim lstrGender As Object = Nothing
+        lbolAgeButtonEnabled = False
         If ctlSex.Text.Length >= 1 Then
             ' Fawns always get an age of 0.5.
             If ctlSex.Text.Trim.ToUpper = "DOES" Or ctlSex.Text.Trim.ToUpper = "FAWNS" Then
@@ -984,13 +980,13 @@ Public Class dlgImageBulkLoader
                     ctlAge.Text = "0.5"
                 End If
             End If
-            lbolFlag = True
+            lbolAgeButtonEnabled = True
             ' The age picture button is turned off for Fawns, Unidentifieds and text made only of
             ' spaces. Empty text turns it on.
             If ctlSex.Text.Trim.ToUpper = "FAWNS" Or ctlSex.Text.Trim.ToUpper = "UNIDENTIFIEDS" Or ctlSex.Text.Trim.ToUpper = "" Then
-                lbolFlag = False
+                lbolAgeButtonEnabled = False
             End If
-            ctlBtnImagesAge.Enabled = lbolFlag
+            ctlBtnImagesAge.Enabled = lbolAgeButtonEnabled
         Else
             ctlBtnImagesAge.Enabled = True
         End If

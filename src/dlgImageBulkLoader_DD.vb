@@ -122,12 +122,11 @@ Public Class dlgImageBulkLoader_DD
         MyBase.InfoSave(vobjSender)
         Call Me.InfoValid(vobjSender)
 
-        Dim tbolVerbose As Boolean = False
+        Dim tbolIsUpdate As Boolean = False
 
-        Dim tobjAGE As Object
         Dim tobjSEX As Object = Nothing
 
-        tbolVerbose = False
+        tbolIsUpdate = False
 
         ' The totals row stores the full trimmed label, such as "Quality Bucks", not the
         ' one-letter code.
@@ -187,8 +186,8 @@ Public Class dlgImageBulkLoader_DD
             mintEntry_ID = objEntry.GetNextPrimaryKey(mintJournal_ID)
 
             mobjEntryDate = tobjTimeStamp
-            tbolVerbose = False
-            Call objEntry.InsertUpdate(Now.ToString("yyyy-MM-dd HH:mm:ss"), Now.ToString("yyyy-MM-dd HH:mm:ss"), tobjTimeStamp, "AutoLoaded Whitetail Observation", 0, mintEntry_ID, 0, mintJournal_ID, "", 4, Not tbolVerbose)
+            tbolIsUpdate = False
+            Call objEntry.InsertUpdate(Now.ToString("yyyy-MM-dd HH:mm:ss"), Now.ToString("yyyy-MM-dd HH:mm:ss"), tobjTimeStamp, "AutoLoaded Whitetail Observation", 0, mintEntry_ID, 0, mintJournal_ID, "", 4, Not tbolIsUpdate)
 
             Call InfoSave_ObservationInfo()
         End If
@@ -201,8 +200,8 @@ Public Class dlgImageBulkLoader_DD
         Dim objTotal As New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER__TOTALS
         mintTotal_ID = objTotal.GetNextPrimaryKey(mintEntry_ID, mintJournal_ID)
 
-        tbolVerbose = False
-        Call objTotal.InsertUpdate(Me.ctlAge.Text, mintEntry_ID, tobjSEX, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Me.ctlNumberObserved.Text, mobjTIME_OBSERVED, mintTotal_ID, Not tbolVerbose)
+        tbolIsUpdate = False
+        Call objTotal.InsertUpdate(Me.ctlAge.Text, mintEntry_ID, tobjSEX, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Me.ctlNumberObserved.Text, mobjTIME_OBSERVED, mintTotal_ID, Not tbolIsUpdate)
 
     End Sub
 
@@ -299,30 +298,29 @@ Public Class dlgImageBulkLoader_DD
     End Sub
 
     Public Sub InfoSave_ObservationInfo()
-        Dim tbolVerbose As Boolean = False
+        Dim tbolIsUpdate As Boolean = False
 
         Dim objDeerObs As New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER
-        tbolVerbose = False
-        Dim tobjLocation_ID As Object = Nothing
+        tbolIsUpdate = False
 
-        Call objDeerObs.InsertUpdate(mintEntry_ID, 2, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Not tbolVerbose)
+        Call objDeerObs.InsertUpdate(mintEntry_ID, 2, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Not tbolIsUpdate)
 
     End Sub
 
     Public Sub InfoSave_ObservationInfo_Deer()
-        Dim tbolVerbose As Boolean = False
+        Dim tbolIsUpdate As Boolean = False
 
         Dim objDeer As New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS
-        tbolVerbose = False
-        Dim tobjDEER_ATTRIBUTE As Object = Nothing
+        tbolIsUpdate = False
+        Dim tobjCOMMENT_ID As Object = Nothing
 
-        Dim tobjAGE_APPROXIMATE As Object = Me.ctlAge.Text.Trim
-        Dim tobjANTLER_CLASS As Object = Nothing
+        Dim tobjESTIMATED_AGE As Object = Me.ctlAge.Text.Trim
+        Dim tobjESTIMATED_AGE_WEEKS As Object = Nothing
         Dim tobjGENDER As Object = Nothing
-        Dim tobjOTHER_CHARACTERISTICS As Object = Nothing
+        Dim tobjANTLER_BC_UNOFFICIAL As Object = Nothing
 
-        Dim tobjMIN As Object = Nothing
-        Dim tobjMAX As Object = Nothing
+        Dim tobjTRACKINGNO_ID As Object = Nothing
+        Dim tobjTRACKINGNO_JOURNAL_ID As Object = Nothing
 
         ' Only the first letter of the sex text is used. "Bucks" and "Quality Bucks" both become
         ' "B". Any other first letter leaves the gender Nothing, and no buck row is written.
@@ -339,7 +337,7 @@ Public Class dlgImageBulkLoader_DD
             End Select
         End If
 
-        Call objDeer.InsertUpdate(tobjDEER_ATTRIBUTE, mintEntry_ID, tobjAGE_APPROXIMATE, tobjANTLER_CLASS, tobjGENDER, tobjOTHER_CHARACTERISTICS, mintIMAGE_ID, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, tobjMIN, tobjMAX, Not tbolVerbose)
+        Call objDeer.InsertUpdate(tobjCOMMENT_ID, mintEntry_ID, tobjESTIMATED_AGE, tobjESTIMATED_AGE_WEEKS, tobjGENDER, tobjANTLER_BC_UNOFFICIAL, mintIMAGE_ID, mintJournal_ID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, tobjTRACKINGNO_ID, tobjTRACKINGNO_JOURNAL_ID, Not tbolIsUpdate)
 
         If tobjGENDER Is Nothing Then Exit Sub
 
@@ -352,25 +350,25 @@ Public Class dlgImageBulkLoader_DD
     End Sub
 
     Public Sub InfoSave_MI_Buck()
-        Dim tbolVerbose As Boolean = False
+        Dim tbolIsUpdate As Boolean = False
 
         Dim objDeerMI As New BS_DO_Wildlife.TBL_APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK
         Call objDeerMI.Populate(mintEntry_ID, mintIMAGE_ID, mintJournal_ID)
 
-        tbolVerbose = False
+        tbolIsUpdate = False
         ' If this entry and image already have a buck row, the final argument passed to
         ' InsertUpdate becomes False instead of True.
         If objDeerMI.DataSet.APP_ENTRY_WILDLIFE_DEER_OBSERVATIONS_MI_BUCK.Rows.Count > 0 Then
-            tbolVerbose = True
+            tbolIsUpdate = True
         End If
 
-        Dim tobjSIDE_OF_BODY_AFFECTED As Object = Nothing
-        Dim tstrICD_CODE As Object = Nothing
-        Dim tobjINJURY_OR_DEFORMITY As Object = Nothing
-        Dim tobjDESCRIPTION As Object = Nothing
-        Dim tobjAGE_CLASS As Object = Nothing
+        Dim tobjHARVEST_ENTRY_ID As Object = Nothing
+        Dim tobjHARVEST_IMAGE_ID As Object = Nothing
+        Dim tobjOBSERVATION_JOURNAL_ID As Object = Nothing
+        Dim tobjOBSERVATION_DEER_ID As Object = Nothing
+        Dim tobjMI_BUCK_ID As Object = Nothing
 
-        Call objDeerMI.InsertUpdate(Me.ctlAntler_BooneCrokett.Text.Trim, Nothing, Nothing, Nothing, Nothing, Nothing, mintEntry_ID, tobjSIDE_OF_BODY_AFFECTED, tstrICD_CODE, tobjAGE_CLASS, tobjINJURY_OR_DEFORMITY, tobjDESCRIPTION, mintIMAGE_ID, mintJournal_ID, Not tbolVerbose)
+        Call objDeerMI.InsertUpdate(Me.ctlAntler_BooneCrokett.Text.Trim, Nothing, Nothing, Nothing, Nothing, Nothing, mintEntry_ID, tobjHARVEST_ENTRY_ID, tobjHARVEST_IMAGE_ID, tobjMI_BUCK_ID, tobjOBSERVATION_JOURNAL_ID, tobjOBSERVATION_DEER_ID, mintIMAGE_ID, mintJournal_ID, Not tbolIsUpdate)
 
     End Sub
 
@@ -414,10 +412,9 @@ Public Class dlgImageBulkLoader_DD
     End Sub
 
     Public Sub Update_Control()
-        Dim tbolVerbose As Boolean = False
+        Dim tbolAgeButtonEnabled As Boolean = False
 
-        tbolVerbose = False
-        Dim tmpValue As Object = Nothing
+        tbolAgeButtonEnabled = False
         If Me.ctlSex.Text.Length >= 1 Then
             ' Choosing fawns forces the age to "0.5". For fawns, unidentifieds or a blank sex, the
             ' age picture button is turned off.
@@ -426,11 +423,11 @@ Public Class dlgImageBulkLoader_DD
                     Me.ctlAge.Text = "0.5"
                 End If
             End If
-            tbolVerbose = True
+            tbolAgeButtonEnabled = True
             If Me.ctlSex.Text.Trim.ToUpper = "FAWNS" Or Me.ctlSex.Text.Trim.ToUpper = "UNIDENTIFIEDS" Or Me.ctlSex.Text.Trim.ToUpper = "" Then
-                tbolVerbose = False
+                tbolAgeButtonEnabled = False
             End If
-            Me.ctlBtnImagesAge.Enabled = tbolVerbose
+            Me.ctlBtnImagesAge.Enabled = tbolAgeButtonEnabled
         Else
             Me.ctlBtnImagesAge.Enabled = True
         End If
@@ -743,10 +740,10 @@ Public Class dlgImageBulkLoader_DD
                     ' shown before is disposed once another one is shown.
                     Me.ctlImageDisplay.Image = System.Drawing.Image.FromFile(mastrFileNames(vintIndex).ToString)
                 Catch
-                    Dim tobjCallingAsm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
+                    Dim tobjExecutingAsm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
                     ' This name has to match the embedded resource's full name, or no placeholder
                     ' is shown.
-                    Dim tstrmResource As System.IO.Stream = tobjCallingAsm.GetManifestResourceStream("App_Main.NoImageAvailable.bmp")
+                    Dim tstrmResource As System.IO.Stream = tobjExecutingAsm.GetManifestResourceStream("App_Main.NoImageAvailable.bmp")
                     If Not tstrmResource Is Nothing Then
                         Dim tobjImageMissing As New Bitmap(tstrmResource)
                         If Not tobjImageMissing Is Nothing Then
