@@ -220,12 +220,12 @@ Public Class mdpMainDD
 
                             ' The old image is disposed before it is replaced, so its GDI+
                             ' resources are released on every page turn and resize.
-                            If Not (CType(objPictureBox, System.Windows.Forms.PictureBox).Image Is Nothing) Then
-                                CType(objPictureBox, System.Windows.Forms.PictureBox).Image.Dispose()
-                                CType(objPictureBox, System.Windows.Forms.PictureBox).Image = Nothing
+                            If Not (objPictureBox.Image Is Nothing) Then
+                                objPictureBox.Image.Dispose()
+                                objPictureBox.Image = Nothing
                             End If
                             If Not (objImage Is Nothing) Then
-                                CType(objPictureBox, System.Windows.Forms.PictureBox).Image = objImage
+                                objPictureBox.Image = objImage
                             End If
 
                         Else
@@ -235,9 +235,9 @@ Public Class mdpMainDD
                                 ' they need two values.
                                 objPictureBox.Values.Clear()
 
-                                If Not (CType(objPictureBox, System.Windows.Forms.PictureBox).Image Is Nothing) Then
-                                    CType(objPictureBox, System.Windows.Forms.PictureBox).Image.Dispose()
-                                    CType(objPictureBox, System.Windows.Forms.PictureBox).Image = Nothing
+                                If Not (objPictureBox.Image Is Nothing) Then
+                                    objPictureBox.Image.Dispose()
+                                    objPictureBox.Image = Nothing
                                 End If
                                 objPictureBox.Title = ""
                             End If
@@ -913,7 +913,7 @@ Public Class mdpMainDD
         If CType(objTypeEntry.DataSet, BS_DO_App_Main.DS_CODE_TYPEENTRY).CODE_TYPEENTRY.Rows.Count > 0 Then
             Dim objRow As BS_DO_App_Main.DS_CODE_TYPEENTRY.CODE_TYPEENTRYRow
             objRow = CType(CType(objTypeEntry.DataSet, BS_DO_App_Main.DS_CODE_TYPEENTRY).CODE_TYPEENTRY.Rows(0), BS_DO_App_Main.DS_CODE_TYPEENTRY.CODE_TYPEENTRYRow)
-            objEntry = DirectCast(Me.External_ShowEntry(objRow.CODE_DESC.Trim(), objRow.CODE_FILENAME.Trim(), objRow.CODE_NAMESPACE.Trim(), vobjEntry_Date, vintEntry_ID, vobjEntry_SEQ, vintImage_ID), BS_CTRL_Base.Form)
+            objEntry = Me.External_ShowEntry(objRow.CODE_DESC.Trim(), objRow.CODE_FILENAME.Trim(), objRow.CODE_NAMESPACE.Trim(), vobjEntry_Date, vintEntry_ID, vobjEntry_SEQ, vintImage_ID)
             ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
             Call objEntry.Dispose()
         Else
@@ -989,7 +989,7 @@ Public Class mdpMainDD
 
         ' The form must be a BS_CTRL_Custom.dlgAbstractEntry, or this cast throws.
         DirectCast(objForm, BS_CTRL_Custom.dlgAbstractEntry).ctlImageViewer.DisplayImage(intFound)
-        Call objForm.ShowDialog(DirectCast(Me, System.Windows.Forms.ContainerControl).ParentForm)
+        Call objForm.ShowDialog(Me.ParentForm)
         ' Reloads the album from its first box after the entry closes, so changes to the entry's
         ' images show.
         Call Me.InfoRefresh(Me)
