@@ -939,10 +939,8 @@ Public Class mdpMainDD
         Dim objType As Type                  ' Type of form_class
         Dim objObject As Object
         Dim objForm As System.Windows.Forms.Form  ' Form to manipulate
-        Dim objCustForm As BS_CTRL_Base.Form
 
-        Dim vstrFilePath As String = vstrFileName
-        Dim objAssembly As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(vstrFilePath)
+        Dim objAssembly As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(vstrFileName)
 
 
         ' Get a reference to the class for the form within the assembly.
@@ -956,9 +954,7 @@ Public Class mdpMainDD
         objForm = DirectCast(objObject, System.Windows.Forms.Form)
         If objForm Is Nothing Then Throw New System.Exception("Unable to create the properties window for the '" & vstrDescription & "' journal.")
 
-        objCustForm = DirectCast(objForm, BS_CTRL_Base.Form)
-
-        Return objCustForm
+        Return DirectCast(objForm, BS_CTRL_Base.Form)
     End Function
 
     Private Function External_ShowEntry(ByVal vstrDescription As String, ByVal vstrFileName As String, ByVal vstrNameSpace As String, ByVal vobjEntry_Date As Object, ByVal vintEntry_ID As Integer, ByVal vobjEntry_SEQ As Object, ByVal vintImage_ID As Integer) As BS_CTRL_Base.Form
