@@ -155,13 +155,13 @@ Public Class mdpMainDD
                     ' Obtain all of images; however, treat L-R, T-B
                     Me.DataSetOfImages(objDataSet, Me.mbolRefreshOnly)
                     ' Index of the last row returned; -1 when the query returned none.
-                    Dim objCursor_Images As Long = objDataSet.Tables(0).Rows.Count - 1
+                    Dim lngCursor_Images As Long = objDataSet.Tables(0).Rows.Count - 1
                     For ii = 0 To intControl_Count
 
                         Dim objImage As System.Drawing.Image = Nothing
                         Dim vstrFilename As String
                         Dim objPictureBox As BS_CTRL_Base.PictureBox
-                        Dim vintImage_ID As Object
+                        Dim vobjIMAGE_ID As Object
                         Dim vobjENTRY_ID As Object
                         ' Moves i to the next album box in Controls order. The boxes were added
                         ' left grid first, then right grid, so box ii is filled in reading order
@@ -172,7 +172,7 @@ Public Class mdpMainDD
                         End While
 
                         ' Boxes past the last row are emptied in the Else branch.
-                        If ii <= objCursor_Images Then
+                        If ii <= lngCursor_Images Then
 
                             Dim intCurrentCursor As Integer = ii
 
@@ -185,7 +185,7 @@ Public Class mdpMainDD
 
                             ' Get Records
 
-                            Me.DataSetRowValues(objDataSet, intCurrentCursor, vobjENTRY_ID, vstrFilename, objImage, vintImage_ID)
+                            Me.DataSetRowValues(objDataSet, intCurrentCursor, vobjENTRY_ID, vstrFilename, objImage, vobjIMAGE_ID)
 
                             ' Set Controls
 
@@ -195,7 +195,7 @@ Public Class mdpMainDD
                                 ' Values(0) is the image id and Values(1) the entry id. The
                                 ' double-click and properties handlers read them in this order.
                                 objPictureBox.Values.Clear()
-                                objPictureBox.Values.Add(vintImage_ID)
+                                objPictureBox.Values.Add(vobjIMAGE_ID)
                                 objPictureBox.Values.Add(vobjENTRY_ID)
                                 objPictureBox.Title = vstrFilename
                             End If
