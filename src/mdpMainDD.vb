@@ -742,7 +742,7 @@ Public Class mdpMainDD
         Dim intFirst_EntryID As Integer
         Static mbolReverseOrderBy As Boolean = False
         Static mintEntry_ID As Integer = 0
-        Static mintJournal_ID As Integer = 0
+        Static mintImage_ID As Integer = 0
 
         Dim bolQueryForward As Boolean = False
 
@@ -772,7 +772,7 @@ Public Class mdpMainDD
 
         mbolReverseOrderBy = Me.mbolReverseOrderBy
         mintEntry_ID = intFirst_EntryID
-        mintJournal_ID = intFirst_ImageID
+        mintImage_ID = intFirst_ImageID
 
         ' The count asked for is mintControl_Total, which after the first refresh is the number of
         ' boxes on both pages, so one query fills the whole spread.
@@ -897,16 +897,16 @@ Public Class mdpMainDD
         Dim objAppJournal As New BS_DO_App_Main.TBL_APP_JOURNAL
         Call objAppJournal.Populate(Me.mintJournal_ID)
 
-        Dim vintValue_Default_TypeEntry_ID As Integer
+        Dim vintTypeJournal_ID As Integer
         If CType(objAppJournal.DataSet, BS_DO_App_Main.DS_APP_JOURNAL).APP_JOURNAL.Rows.Count > 0 Then
             Dim objRow As BS_DO_App_Main.DS_APP_JOURNAL.APP_JOURNALRow
             objRow = CType(CType(objAppJournal.DataSet, BS_DO_App_Main.DS_APP_JOURNAL).APP_JOURNAL.Rows(0), BS_DO_App_Main.DS_APP_JOURNAL.APP_JOURNALRow)
-            vintValue_Default_TypeEntry_ID = objRow.TYPEJOURNAL_ID
+            vintTypeJournal_ID = objRow.TYPEJOURNAL_ID
         End If
 
 
         Dim objTypeEntry As New BS_DO_App_Main.TBL_CODE_TYPEENTRY
-        Call objTypeEntry.Populate(vintEntryType_ID, vintValue_Default_TypeEntry_ID)
+        Call objTypeEntry.Populate(vintEntryType_ID, vintTypeJournal_ID)
 
         Dim objEntry As BS_CTRL_Base.Form
 
