@@ -155,13 +155,13 @@ Public Class mdpMainDD
                     ' Obtain all of images; however, treat L-R, T-B
                     Me.DataSetOfImages(objDataSet, Me.mbolRefreshOnly)
                     ' Index of the last row returned; -1 when the query returned none.
-                    Dim objCursor_Images As Long = objDataSet.Tables(0).Rows.Count - 1
+                    Dim lngCursor_Images As Long = objDataSet.Tables(0).Rows.Count - 1
                     For ii = 0 To intControl_Count
 
                         Dim objImage As System.Drawing.Image = Nothing
                         Dim vstrFilename As String
                         Dim objPictureBox As BS_CTRL_Base.PictureBox
-                        Dim vintImage_ID As Object
+                        Dim vobjIMAGE_ID As Object
                         Dim vobjENTRY_ID As Object
                         ' Moves i to the next album box in Controls order. The boxes were added
                         ' left grid first, then right grid, so box ii is filled in reading order
@@ -172,7 +172,7 @@ Public Class mdpMainDD
                         End While
 
                         ' Boxes past the last row are emptied in the Else branch.
-                        If ii <= objCursor_Images Then
+                        If ii <= lngCursor_Images Then
 
                             Dim intCurrentCursor As Integer = ii
 
@@ -185,7 +185,7 @@ Public Class mdpMainDD
 
                             ' Get Records
 
-                            Me.DataSetRowValues(objDataSet, intCurrentCursor, vobjENTRY_ID, vstrFilename, objImage, vintImage_ID)
+                            Me.DataSetRowValues(objDataSet, intCurrentCursor, vobjENTRY_ID, vstrFilename, objImage, vobjIMAGE_ID)
 
                             ' Set Controls
 
@@ -195,7 +195,7 @@ Public Class mdpMainDD
                                 ' Values(0) is the image id and Values(1) the entry id. The
                                 ' double-click and properties handlers read them in this order.
                                 objPictureBox.Values.Clear()
-                                objPictureBox.Values.Add(vintImage_ID)
+                                objPictureBox.Values.Add(vobjIMAGE_ID)
                                 objPictureBox.Values.Add(vobjENTRY_ID)
                                 objPictureBox.Title = vstrFilename
                             End If
@@ -220,12 +220,12 @@ Public Class mdpMainDD
 
                             ' The old image is disposed before it is replaced, so its GDI+
                             ' resources are released on every page turn and resize.
-                            If Not (CType(objPictureBox, System.Windows.Forms.PictureBox).Image Is Nothing) Then
-                                CType(objPictureBox, System.Windows.Forms.PictureBox).Image.Dispose()
-                                CType(objPictureBox, System.Windows.Forms.PictureBox).Image = Nothing
+                            If Not (objPictureBox.Image Is Nothing) Then
+                                objPictureBox.Image.Dispose()
+                                objPictureBox.Image = Nothing
                             End If
                             If Not (objImage Is Nothing) Then
-                                CType(objPictureBox, System.Windows.Forms.PictureBox).Image = objImage
+                                objPictureBox.Image = objImage
                             End If
 
                         Else
@@ -235,9 +235,9 @@ Public Class mdpMainDD
                                 ' they need two values.
                                 objPictureBox.Values.Clear()
 
-                                If Not (CType(objPictureBox, System.Windows.Forms.PictureBox).Image Is Nothing) Then
-                                    CType(objPictureBox, System.Windows.Forms.PictureBox).Image.Dispose()
-                                    CType(objPictureBox, System.Windows.Forms.PictureBox).Image = Nothing
+                                If Not (objPictureBox.Image Is Nothing) Then
+                                    objPictureBox.Image.Dispose()
+                                    objPictureBox.Image = Nothing
                                 End If
                                 objPictureBox.Title = ""
                             End If
@@ -742,7 +742,7 @@ Public Class mdpMainDD
         Dim intFirst_EntryID As Integer
         Static mbolReverseOrderBy As Boolean = False
         Static mintEntry_ID As Integer = 0
-        Static mintJournal_ID As Integer = 0
+        Static mintImage_ID As Integer = 0
 
         Dim bolQueryForward As Boolean = False
 
@@ -772,7 +772,7 @@ Public Class mdpMainDD
 
         mbolReverseOrderBy = Me.mbolReverseOrderBy
         mintEntry_ID = intFirst_EntryID
-        mintJournal_ID = intFirst_ImageID
+        mintImage_ID = intFirst_ImageID
 
         ' The count asked for is mintControl_Total, which after the first refresh is the number of
         ' boxes on both pages, so one query fills the whole spread.
@@ -897,23 +897,23 @@ Public Class mdpMainDD
         Dim objAppJournal As New BS_DO_App_Main.TBL_APP_JOURNAL
         Call objAppJournal.Populate(Me.mintJournal_ID)
 
-        Dim vintValue_Default_TypeEntry_ID As Integer
+        Dim vintTypeJournal_ID As Integer
         If CType(objAppJournal.DataSet, BS_DO_App_Main.DS_APP_JOURNAL).APP_JOURNAL.Rows.Count > 0 Then
             Dim objRow As BS_DO_App_Main.DS_APP_JOURNAL.APP_JOURNALRow
             objRow = CType(CType(objAppJournal.DataSet, BS_DO_App_Main.DS_APP_JOURNAL).APP_JOURNAL.Rows(0), BS_DO_App_Main.DS_APP_JOURNAL.APP_JOURNALRow)
-            vintValue_Default_TypeEntry_ID = objRow.TYPEJOURNAL_ID
+            vintTypeJournal_ID = objRow.TYPEJOURNAL_ID
         End If
 
 
         Dim objTypeEntry As New BS_DO_App_Main.TBL_CODE_TYPEENTRY
-        Call objTypeEntry.Populate(vintEntryType_ID, vintValue_Default_TypeEntry_ID)
+        Call objTypeEntry.Populate(vintEntryType_ID, vintTypeJournal_ID)
 
         Dim objEntry As BS_CTRL_Base.Form
 
         If CType(objTypeEntry.DataSet, BS_DO_App_Main.DS_CODE_TYPEENTRY).CODE_TYPEENTRY.Rows.Count > 0 Then
             Dim objRow As BS_DO_App_Main.DS_CODE_TYPEENTRY.CODE_TYPEENTRYRow
             objRow = CType(CType(objTypeEntry.DataSet, BS_DO_App_Main.DS_CODE_TYPEENTRY).CODE_TYPEENTRY.Rows(0), BS_DO_App_Main.DS_CODE_TYPEENTRY.CODE_TYPEENTRYRow)
-            objEntry = DirectCast(Me.External_ShowEntry(objRow.CODE_DESC.Trim(), objRow.CODE_FILENAME.Trim(), objRow.CODE_NAMESPACE.Trim(), vobjEntry_Date, vintEntry_ID, vobjEntry_SEQ, vintImage_ID), BS_CTRL_Base.Form)
+            objEntry = Me.External_ShowEntry(objRow.CODE_DESC.Trim(), objRow.CODE_FILENAME.Trim(), objRow.CODE_NAMESPACE.Trim(), vobjEntry_Date, vintEntry_ID, vobjEntry_SEQ, vintImage_ID)
             ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
             Call objEntry.Dispose()
         Else
@@ -939,10 +939,8 @@ Public Class mdpMainDD
         Dim objType As Type                  ' Type of form_class
         Dim objObject As Object
         Dim objForm As System.Windows.Forms.Form  ' Form to manipulate
-        Dim objCustForm As BS_CTRL_Base.Form
 
-        Dim vstrFilePath As String = vstrFileName
-        Dim objAssembly As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(vstrFilePath)
+        Dim objAssembly As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(vstrFileName)
 
 
         ' Get a reference to the class for the form within the assembly.
@@ -956,9 +954,7 @@ Public Class mdpMainDD
         objForm = DirectCast(objObject, System.Windows.Forms.Form)
         If objForm Is Nothing Then Throw New System.Exception("Unable to create the properties window for the '" & vstrDescription & "' journal.")
 
-        objCustForm = DirectCast(objForm, BS_CTRL_Base.Form)
-
-        Return objCustForm
+        Return DirectCast(objForm, BS_CTRL_Base.Form)
     End Function
 
     Private Function External_ShowEntry(ByVal vstrDescription As String, ByVal vstrFileName As String, ByVal vstrNameSpace As String, ByVal vobjEntry_Date As Object, ByVal vintEntry_ID As Integer, ByVal vobjEntry_SEQ As Object, ByVal vintImage_ID As Integer) As BS_CTRL_Base.Form
@@ -989,7 +985,7 @@ Public Class mdpMainDD
 
         ' The form must be a BS_CTRL_Custom.dlgAbstractEntry, or this cast throws.
         DirectCast(objForm, BS_CTRL_Custom.dlgAbstractEntry).ctlImageViewer.DisplayImage(intFound)
-        Call objForm.ShowDialog(DirectCast(Me, System.Windows.Forms.ContainerControl).ParentForm)
+        Call objForm.ShowDialog(Me.ParentForm)
         ' Reloads the album from its first box after the entry closes, so changes to the entry's
         ' images show.
         Call Me.InfoRefresh(Me)
