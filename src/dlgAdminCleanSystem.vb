@@ -79,7 +79,7 @@ Public Class dlgAdminCleanSystem
     ''' </summary>
     Function ProcessCleanUp() As Boolean
 
-        Dim blnFalse As Boolean = False
+        Dim blnReturnValue As Boolean = False
         Dim dlgProgress As DlgProgressIndicator = New DlgProgressIndicator
 
         Try
@@ -93,7 +93,7 @@ Public Class dlgAdminCleanSystem
 
             Dim strMsg As String = "The temporary, error, export and profile files of RenroVex were cleaned up."
 
-            Dim vargOptionalArgs() As Object = New Object(5) {}
+            Dim vobjCutOffDate() As Object = New Object(5) {}
             Dim vstrFilePath(5) As String
             Dim vstrSearchSpec(5) As String
 
@@ -113,13 +113,13 @@ Public Class dlgAdminCleanSystem
 
             ' Nothing means no age test, so every matching file in the two temp folders is
             ' deleted.
-            vargOptionalArgs(0) = Nothing
-            vargOptionalArgs(1) = Nothing
+            vobjCutOffDate(0) = Nothing
+            vobjCutOffDate(1) = Nothing
             ' Run at noon on the 20th, this gives noon on the 5th. Files written at or after that
             ' time are kept.
-            vargOptionalArgs(2) = DateAdd(DateInterval.Day, -15, System.DateTime.Now)
-            vargOptionalArgs(3) = DateAdd(DateInterval.Day, -15, System.DateTime.Now)
-            vargOptionalArgs(4) = DateAdd(DateInterval.Day, -15, System.DateTime.Now)
+            vobjCutOffDate(2) = DateAdd(DateInterval.Day, -15, System.DateTime.Now)
+            vobjCutOffDate(3) = DateAdd(DateInterval.Day, -15, System.DateTime.Now)
+            vobjCutOffDate(4) = DateAdd(DateInterval.Day, -15, System.DateTime.Now)
 
             ' The same index selects folder, pattern and cutoff, so the three arrays must stay
             ' aligned.
@@ -139,11 +139,11 @@ Public Class dlgAdminCleanSystem
                         If File.Exists(file_name) Then
                             Dim blnWipe As Boolean = True
 
-                            If vargOptionalArgs(intIndex) IsNot Nothing Then
-                                If IsDate(vargOptionalArgs(intIndex)) Then
+                            If vobjCutOffDate(intIndex) IsNot Nothing Then
+                                If IsDate(vobjCutOffDate(intIndex)) Then
                                     ' Lastedit datetime
                                     Dim dtLastEdit As DateTime = File.GetLastWriteTime(file_name)
-                                    If dtLastEdit >= CDate(vargOptionalArgs(intIndex)) Then
+                                    If dtLastEdit >= CDate(vobjCutOffDate(intIndex)) Then
                                         blnWipe = False
                                     End If
                                 End If
@@ -174,7 +174,7 @@ Public Class dlgAdminCleanSystem
             End If
             Throw
         Finally
-            ProcessCleanUp = blnFalse
+            ProcessCleanUp = blnReturnValue
         End Try
 
     End Function
