@@ -478,7 +478,7 @@ Public Class dlgJournalOpen
 
     End Sub
 
-    Private Sub dlgJournalNew_Load(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub dlgJournalOpen_Load(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles MyBase.Load
         ' Because InfoRefresh may close the form, the dialog can end during Load and never appear,
         ' with 0 or 1 journals.
         InfoRefresh(Me)
