@@ -39,9 +39,9 @@ Public Class dlgOptions : Inherits FormDialog
 
     ctlFlag_TimeEntry.Checked = [Global].mobjApp.FlagEntryExactTime
     ' Exactly one of the two time controls is visible.
-    Dim llngTimeType As Boolean = ctlFlag_TimeEntry.Checked
-    ctlTimeEntry_Sample.ctlTimeExact.Visible = llngTimeType
-    ctlTimeEntry_Sample.ctlTimeSelection.Visible = Not llngTimeType
+    Dim lboolExactTime As Boolean = ctlFlag_TimeEntry.Checked
+    ctlTimeEntry_Sample.ctlTimeExact.Visible = lboolExactTime
+    ctlTimeEntry_Sample.ctlTimeSelection.Visible = Not lboolExactTime
 
     ctlFlag_DecimalDegrees.Checked = [Global].mobjApp.FlagEntryDecimalDegrees
     ctlFlag_DecimalMinutes.Checked = [Global].mobjApp.FlagEntryDecimalMinutes
@@ -240,7 +240,7 @@ Public Class dlgOptions : Inherits FormDialog
             lobjStreamImage = New MemoryStream
             ' Scales the image to a 100-pixel-high thumbnail. For example, 400 wide by 200 high
             ' gives 100 / 200 * 400 = 200 wide.
-            lintWidth = CInt(Math.Round((CType(100 / lobjBitmap.Height * lobjBitmap.Width, Double))))
+            lintWidth = CInt(Math.Round(100 / lobjBitmap.Height * lobjBitmap.Width))
             lobjBitmap.GetThumbnailImage(lintWidth, 100, Nothing, Nothing).Save(lobjStreamImage, Imaging.ImageFormat.Jpeg)
 
             'Set the byte array
@@ -269,9 +269,9 @@ Public Class dlgOptions : Inherits FormDialog
   Private Sub ctlBTN_ReportLogo_Delete_Click(ByVal vobjSender As System.Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlBTN_ReportLogo_Delete.Click
     Try
 
-      Dim lobjREST As New BS_DO_App_Main.TBL_APP_DATA_IMAGES
+      Dim lobjDO As New BS_DO_App_Main.TBL_APP_DATA_IMAGES
       ' The stored logo row is removed at once. Cancel does not bring it back.
-      lobjREST.Delete("DEFAULT_APP_REPORTLOGO")
+      lobjDO.Delete("DEFAULT_APP_REPORTLOGO")
       ctlReportLogo.Image = Nothing
 
     Catch ex As Exception
@@ -325,11 +325,11 @@ Public Class dlgOptions : Inherits FormDialog
   Private Sub ctlFlag_TimeEntry_CheckedChanged(ByVal vobjSender As Object, ByVal vobjEventArgs As System.EventArgs) Handles ctlFlag_TimeEntry.CheckedChanged
 
     Try
-      Dim llngTimeType As Boolean = ctlFlag_TimeEntry.Checked
-      ctlTimeEntry_Sample.ctlTimeExact.Visible = llngTimeType
-      ctlLabel_TimeExact1.Visible = llngTimeType
-      ctlLabel_TimeExact2.Visible = llngTimeType
-      ctlTimeEntry_Sample.ctlTimeSelection.Visible = Not llngTimeType
+      Dim lboolExactTime As Boolean = ctlFlag_TimeEntry.Checked
+      ctlTimeEntry_Sample.ctlTimeExact.Visible = lboolExactTime
+      ctlLabel_TimeExact1.Visible = lboolExactTime
+      ctlLabel_TimeExact2.Visible = lboolExactTime
+      ctlTimeEntry_Sample.ctlTimeSelection.Visible = Not lboolExactTime
     Catch ex As Exception
       mobjApp.HandleError(ex, Me)
     Finally
