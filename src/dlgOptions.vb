@@ -349,7 +349,6 @@ Public Class dlgOptions : Inherits FormDialog
 
     'Process
     Dim lobjDO As New BS_DO_App_Main.TBL_APP_DATA
-    Dim lobjSet As New BS_DO_App_Main.DS_APP_DATA
     lobjDO.Populate(vstrKey)
     If lobjDO.DataSet.Tables(0).Rows.Count > 0 Then
       Dim lobjROW As BS_DO_App_Main.DS_APP_DATA.APP_DATARow = lobjDO.DataSet.Tables(0).Rows(0)
@@ -364,7 +363,6 @@ Public Class dlgOptions : Inherits FormDialog
 
     'Processing
     Dim lobjDO As New BS_DO_App_Main.TBL_APP_DATA_IMAGES
-    Dim lobjSet As New BS_DO_App_Main.DS_APP_DATA_IMAGES
     lobjDO.Populate(vstrKey)
     If lobjDO.DataSet.Tables(0).Rows.Count > 0 Then
       Dim lobjROW As BS_DO_App_Main.DS_APP_DATA_IMAGES.APP_DATA_IMAGESRow = lobjDO.DataSet.Tables(0).Rows(0)
@@ -408,7 +406,6 @@ Public Class dlgOptions : Inherits FormDialog
     'Processing
     Dim lflagExists As Boolean = False
     Dim lobjDO As New BS_DO_App_Main.TBL_APP_DATA
-    Dim lobjSet As New BS_DO_App_Main.DS_APP_DATA
     lobjDO.Populate(vstrKey)
     If lobjDO.DataSet.Tables(0).Rows.Count > 0 Then
       lflagExists = True
@@ -429,7 +426,6 @@ Public Class dlgOptions : Inherits FormDialog
     'Processing
     Dim lflagExists As Boolean = False
     Dim lobjDO As New BS_DO_App_Main.TBL_APP_DATA_IMAGES
-    Dim lobjSet As New BS_DO_App_Main.DS_APP_DATA_IMAGES
     lobjDO.Populate(vstrKey)
     If lobjDO.DataSet.Tables(0).Rows.Count > 0 Then
       lflagExists = True

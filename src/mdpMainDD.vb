@@ -1310,7 +1310,6 @@ Public Class mdpMainDD
     ''' </summary>
     Public Sub InfoRefresh_DatabaseData(ByVal vstrKey As String, ByRef rstrValue As String)
         Dim objTBLApp As New BS_DO_App_Main.TBL_APP_DATA
-        Dim objDS As New BS_DO_App_Main.DS_APP_DATA
 
         '-----------------------------------------------------
         ' Get Application Data
@@ -1472,7 +1471,6 @@ Public Class mdpMainDD
 
 
         Dim objTBLDatabase As New BS_DO_App_Main.TBL_APP_DATA
-        Dim objDS As New BS_DO_App_Main.DS_APP_DATA
 
         '-----------------------------------------------------
         ' CHECK IF RECORD EXISTS
